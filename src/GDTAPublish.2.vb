@@ -213,7 +213,7 @@ Friend Class GTmpProxy
 
         If Not bFound Then
             pg = New GTmpPriceGroup()
-            bFound = GGlobal.GDataGDGlobal.GD.FindPriceGroup(key.GetCompanyCode, key.GetCode, pg)
+            bFound = GGlobal.GDataGDGlobal_definst.GD.FindPriceGroup(key.GetCompanyCode, key.GetCode, pg)
             If bFound Then
                 _priceGroupList.Add(pg, key.GetKey())
             End If

@@ -59,7 +59,7 @@ Public Class GLogMaker
     ''' For example, code "ABC" gives GLocalPath &amp; "\log\DTA\Publishing-ABC.html".
     ''' </summary>
     Shared Function GetFilePath(ByVal webPartnerCode As String) As String
-        GetFilePath = GGlobal.GB.GLocalPath & "\log\DTA\Publishing-" & webPartnerCode & ".html"
+        GetFilePath = GGlobal.GBasicGBGlobal_definst.GB.GLocalPath & "\log\DTA\Publishing-" & webPartnerCode & ".html"
     End Function
 
     ''' <summary>

@@ -48,11 +48,11 @@ Friend Module MLog
                         ' stays roughly in its column.
                         debugMsg.Append("             ")
                     Else
-                        debugMsg.Append(GGlobal.GD.MainCurrency.FormatCurr(item.Value.Price.Value) & "   ")
+                        debugMsg.Append(GGlobal.GDataGDGlobal_definst.GD.MainCurrency.FormatCurr(item.Value.Price.Value) & "   ")
                     End If
 
                     If Not item.Value.MoreUnitPrice.DoubleIsNull Then
-                        debugMsg.Append(GGlobal.GD.MainCurrency.FormatCurr(item.Value.MoreUnitPrice.Value))
+                        debugMsg.Append(GGlobal.GDataGDGlobal_definst.GD.MainCurrency.FormatCurr(item.Value.MoreUnitPrice.Value))
                     End If
 
                 Else

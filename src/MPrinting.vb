@@ -64,7 +64,7 @@ Module MPrinting
                         ' lookup fails, no deposit is checked in this pass.
                         If tpg.Ticket.VariableSupport.Value Then
                             Dim Support As New GSupport
-                            Result = GD.FindSupport(tpg.Ticket.Support_CompanyCode, tpg.Ticket.Support_Code, Support)
+                            Result = GDataGDGlobal_definst.GD.FindSupport(tpg.Ticket.Support_CompanyCode, tpg.Ticket.Support_Code, Support)
                             If Result Then
                                 SupportColl.Add(Support)
                             End If
@@ -111,7 +111,7 @@ Module MPrinting
                     ' linked tickets are still processed below.
                     If (pfType = GData.GDeclaration.EPFType.SaleType And tpg.Ticket.Printable.Value) OrElse (pfType = GData.GDeclaration.EPFType.ReservationType And tpg.Ticket.CRetraining.Value) Then
                         PrintingFormat = New GPrintingFormat
-                        Result = GD.FindPrintingFormatForOPOS(tpg.PriceGroup.CompanyCode, tpg.PriceGroup.Code, tpg.Ticket, pfType, PrintingFormatColl)
+                        Result = GDataGDGlobal_definst.GD.FindPrintingFormatForOPOS(tpg.PriceGroup.CompanyCode, tpg.PriceGroup.Code, tpg.Ticket, pfType, PrintingFormatColl)
                         If Result Then
                             For Each PrintingFormat In PrintingFormatColl
 
@@ -218,7 +218,7 @@ Module MPrinting
                         ' separately issued ones get their own formats here.
                         If Not LT.IssueOnSameTicket Then
                             PrintingFormat = New GPrintingFormat
-                            Result = GD.FindPrintingFormatForOPOS(tpg.PriceGroup.CompanyCode, tpg.PriceGroup.Code, LT, pfType, PrintingFormatColl)
+                            Result = GDataGDGlobal_definst.GD.FindPrintingFormatForOPOS(tpg.PriceGroup.CompanyCode, tpg.PriceGroup.Code, LT, pfType, PrintingFormatColl)
 
                             If Result Then
 
@@ -1212,14 +1212,14 @@ Module MPrinting
                 TextFixText = New GDTACommon.TextPrintItemFixText()
                 ' Start and end dates are formatted once at publish time from GD.GDConfig and
                 ' printed as fixed text, cut like other fixed texts.
-                TextFixText.Text = FormatFixedText(TF, GD.GDConfig.StartDate.FormatString(GetFormat(TF.DisplayFormat)))
+                TextFixText.Text = FormatFixedText(TF, GDataGDGlobal_definst.GD.GDConfig.StartDate.FormatString(GetFormat(TF.DisplayFormat)))
                 NewPMI.Add(TextFixText)
                 Result = True
 
 
             Case GData.GDeclaration.EInfoCode.InfoEndDateTicket
                 TextFixText = New GDTACommon.TextPrintItemFixText()
-                TextFixText.Text = FormatFixedText(TF, GD.GDConfig.EndDate.FormatString(GetFormat(TF.DisplayFormat)))
+                TextFixText.Text = FormatFixedText(TF, GDataGDGlobal_definst.GD.GDConfig.EndDate.FormatString(GetFormat(TF.DisplayFormat)))
                 NewPMI.Add(TextFixText)
                 Result = True
 
@@ -1739,7 +1739,7 @@ Module MPrinting
                         Dim PType As New GData.GProductType
                         ' If the product type is not found, no mask is built and no id is
                         ' recorded.
-                        If Not GD.FindProductType(LinkedTicket.ProductType_CompanyCode, LinkedTicket.ProductType_Code, PType) Then
+                        If Not GDataGDGlobal_definst.GD.FindProductType(LinkedTicket.ProductType_CompanyCode, LinkedTicket.ProductType_Code, PType) Then
                             Exit Sub
                         End If
 
@@ -1913,7 +1913,7 @@ Module MPrinting
             Case "CustomerTypeLabel"
                 Dim CusType As New GData.GCustomerType
 
-                If GD.FindCustomerType(tpg.Ticket.CustomerType_CompanyCode, tpg.Ticket.CustomerType_Code, CusType) Then
+                If GDataGDGlobal_definst.GD.FindCustomerType(tpg.Ticket.CustomerType_CompanyCode, tpg.Ticket.CustomerType_Code, CusType) Then
                     Result = CusType.Label.Value
                 End If
             Case "TicketType"
@@ -1925,13 +1925,13 @@ Module MPrinting
                 Result = tpg.Ticket.Usage
             Case "UnitLabel"
                 Dim UType As New GData.GUnit
-                If GD.FindUnit(tpg.Ticket.Unit_CompanyCode, tpg.Ticket.Unit_Code, UType) Then
+                If GDataGDGlobal_definst.GD.FindUnit(tpg.Ticket.Unit_CompanyCode, tpg.Ticket.Unit_Code, UType) Then
                     Result = UType.Label.Value
 
                 End If
             Case "ProductTypeLabel"
                 Dim PType As New GData.GProductType
-                If GD.FindProductType(tpg.Ticket.ProductType_CompanyCode, tpg.Ticket.ProductType_Code, PType) Then
+                If GDataGDGlobal_definst.GD.FindProductType(tpg.Ticket.ProductType_CompanyCode, tpg.Ticket.ProductType_Code, PType) Then
                     Result = PType.Label.Value
                 End If
 

@@ -3134,4 +3134,262 @@ Namespace GDTACommon
 
     End Enum
 
+    ''' <summary>
+    ''' Undefined is 0 and is the value of an unset media type.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")> _
+    Public Enum TicketMediaTypeEnum
+
+        '''<remarks/>
+        Undefined
+
+        '''<remarks/>
+        Barcode
+
+        '''<remarks/>
+        Keycard
+
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")> _
+    Public Enum TicketEraseModeEnum
+
+        '''<remarks/>
+        Standard
+
+    End Enum
+
+    ''' <summary>
+    ''' Values the printer fills in at sale time.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")> _
+    Public Enum TextPlaceHolderEnum
+
+        '''<remarks/>
+        Barcode
+
+        '''<remarks/>
+        CashierNumber
+
+        '''<remarks/>
+        CashierName
+
+        '''<remarks/>
+        CashDeskNumber
+
+        '''<remarks/>
+        CashDeskName
+
+        '''<remarks/>
+        TicketSellerName
+
+        '''<remarks/>
+        OrderTotalPrice
+
+        '''<remarks/>
+        PermissionValidFrom
+
+        '''<remarks/>
+        PermissionValidTo
+
+        '''<remarks/>
+        OrderDate
+
+        '''<remarks/>
+        PaymentType
+
+        '''<remarks/>
+        B2BUID
+
+        '''<remarks/>
+        B2BName
+
+        '''<remarks/>
+        PermissionSerialNumber
+
+        '''<remarks/>
+        ProductTaxRate
+
+        '''<remarks/>
+        B2CIdentifier
+
+        '''<remarks/>
+        B2CLastName
+
+        '''<remarks/>
+        B2CFirstName
+
+        '''<remarks/>
+        OrderItemUnitPrice
+
+        '''<remarks/>
+        ValidityCategory
+
+        '''<remarks/>
+        B2BAddress1stLine
+
+        '''<remarks/>
+        B2BAddress2ndLine
+
+        '''<remarks/>
+        B2BAddress3rdLine
+
+        '''<remarks/>
+        B2BCity
+
+        '''<remarks/>
+        B2BZipCode
+
+        '''<remarks/>
+        B2BCountryCode
+
+        '''<remarks/>
+        B2CAddress1stLine
+
+        '''<remarks/>
+        B2CAddress2ndLine
+
+        '''<remarks/>
+        B2CAddress3rdLine
+
+        '''<remarks/>
+        B2CAddress4thLine
+
+        '''<remarks/>
+        B2CBirthDate
+
+        '''<remarks/>
+        B2CCity
+
+        '''<remarks/>
+        B2CZipCode
+
+        '''<remarks/>
+        B2CTitle
+
+        '''<remarks/>
+        B2CNationality
+
+        '''<remarks/>
+        B2CCountryCode
+
+        '''<remarks/>
+        DataCarrierChipId
+
+        '''<remarks/>
+        DataCarrierSerialNumber
+
+        '''<remarks/>
+        DataCarrierLuhnNumber
+
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")> _
+    Public Enum TextPrintItemConditionEnum
+
+        '''<remarks/>
+        Always
+
+    End Enum
+
+    ''' <summary>
+    ''' Named like the members of System.Drawing.StringFormatFlags.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")> _
+    Public Enum StringFormatFlagEnum
+
+        '''<remarks/>
+        DirectionRightToLeft
+
+        '''<remarks/>
+        DirectionVertical
+
+        '''<remarks/>
+        FitBlackBox
+
+        '''<remarks/>
+        DisplayFormatControl
+
+        '''<remarks/>
+        NoFontFallback
+
+        '''<remarks/>
+        MeasureTrailingSpaces
+
+        '''<remarks/>
+        NoWrap
+
+        '''<remarks/>
+        LineLimit
+
+        '''<remarks/>
+        NoClip
+
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/datacarrier")> _
+    Public Enum TicketSideEnum
+
+        '''<remarks/>
+        Front
+
+        '''<remarks/>
+        Back
+
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")> _
+    Public Enum ValidationTypeEnum
+
+        '''<remarks/>
+        Undefined
+
+    End Enum
+
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/permission")> _
+    Public Enum UsageEnum
+
+        '''<remarks/>
+        Undefined
+
+    End Enum
+
+    ''' <summary>
+    ''' Day is 0 and is the value of an unset unit.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
+     System.SerializableAttribute(), _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")> _
+    Public Enum ValueUnitEnum
+
+        '''<remarks/>
+        Day
+
+        '''<remarks/>
+        Point
+
+        '''<remarks/>
+        Season
+
+        '''<remarks/>
+        Year
+
+    End Enum
+
 End Namespace

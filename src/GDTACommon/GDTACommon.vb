@@ -1251,4 +1251,127 @@ Namespace GDTACommon
     End Class
 
 
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")>
+    Public Class DailyTimePeriodSeries
+        Inherits TimePeriodSeriesBase
+    End Class
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")>
+    Public Class BooleanAttributeType
+        Inherits AttributeType
+    End Class
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")>
+    Public Class DateAttributeType
+        Inherits AttributeType
+    End Class
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")>
+    Public Class DateTimeAttributeType
+        Inherits AttributeType
+    End Class
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")>
+    Public Class BinaryAttributeType
+        Inherits AttributeType
+    End Class
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/common")>
+    Public Class ImageAttributeType
+        Inherits AttributeType
+    End Class
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.8.3928.0"),
+     System.SerializableAttribute(),
+     System.Diagnostics.DebuggerStepThroughAttribute(),
+     System.ComponentModel.DesignerCategoryAttribute("code"),
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.skidata.com/contractor/dtaservice/v9_1/catalog")>
+    Public Class Color
+
+        ''' <summary>
+        ''' The red, green and blue components of the colour, 0 to 255.
+        ''' </summary>
+        Private redField As Byte
+
+        Private greenField As Byte
+
+        Private blueField As Byte
+
+        '''<remarks/>
+        Public Property Red() As Byte
+            Get
+                Return Me.redField
+            End Get
+            Set
+                Me.redField = value
+            End Set
+        End Property
+
+        '''<remarks/>
+        Public Property Green() As Byte
+            Get
+                Return Me.greenField
+            End Get
+            Set
+                Me.greenField = value
+            End Set
+        End Property
+
+        '''<remarks/>
+        Public Property Blue() As Byte
+            Get
+                Return Me.blueField
+            End Get
+            Set
+                Me.blueField = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' XmlSerializer needs a public parameterless constructor.
+        ''' </summary>
+        Public Sub New()
+
+        End Sub
+
+        Public Sub New(color As System.Drawing.Color)
+
+            Me.Red = color.R
+            Me.Green = color.G
+            Me.Blue = color.B
+
+        End Sub
+    End Class
+
 End Namespace
