@@ -32,6 +32,7 @@ Module MCurrency
             .Currency1 = currency.Label.Value,
             .CurrencyCode = GetCurrencyCode(currency.CodeIso.Value),
             .DigitsAfterDecimalPoint = CInt(-Math.Log10(currency.CurrencyPrecision.Value)),
+            .DigitsAfterDecimalPointSpecified = True,
             .RoundingPrecision = CDec(currency.BusinessRound.Value),
             .RoundingRule = GetCurrencyRoundingRule(currency.BusinessRoundRule)
         }

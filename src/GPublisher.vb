@@ -64,8 +64,9 @@ Public Class GPublisher
             End If
 
         Catch ex As Exception
-            ' An exception is logged here and not rethrown; the result still follows bSuccess.
+            ' An exception is logged here and not rethrown; it fails the run.
             MLog.Log(GBasicCS.TraceLevel.ERR, ex.Message)
+            bSuccess = False
         End Try
         If bSuccess Then
             pc.LastPublishState = GDta.GDeclaration.ELastPublishState.EPSTPublished

@@ -399,8 +399,8 @@ Namespace GBasic
 
         Public Function Init(loadSettings As Boolean) As Boolean
             If loadSettings Then
-                G7Path = Setting("G7Path")
-                GLocalPath = Setting("GLocalPath")
+                G7Path = FullPath(Setting("G7Path"))
+                GLocalPath = FullPath(Setting("GLocalPath"))
                 Language = Setting("Language")
             End If
             Return G7Path <> "" AndAlso GLocalPath <> ""
@@ -408,11 +408,17 @@ Namespace GBasic
 
         Public Sub ErrorInitMessage(message As String, className As String, methodName As String, info As String)
             [Error].InitWithString(message, GDeclaration.EErrorLevel.EError, className, methodName, info, "", 0, "")
-            Console.Error.WriteLine(message)
         End Sub
 
         Friend Shared Function Setting(name As String) As String
             Return If(ConfigurationManager.AppSettings(name), "")
+        End Function
+
+        ''' <summary>
+        ''' A folder setting; a relative one is taken from the program's folder.
+        ''' </summary>
+        Private Shared Function FullPath(folder As String) As String
+            Return If(folder = "", "", IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, LocalPath(folder))))
         End Function
 
         ''' <summary>

@@ -27,23 +27,33 @@ Namespace GBasic
             End Try
         End Function
 
-        Private Function Command(sql As String, args() As Object) As NpgsqlCommand
+        ''' <summary>
+        ''' Runs a statement; one that fails ends the transaction it ran in, rolled back.
+        ''' </summary>
+        Private Function Run(Of T)(sql As String, args() As Object, action As Func(Of NpgsqlCommand, T)) As T
             Dim cmd As New NpgsqlCommand(sql, _connection, _transaction)
             For i = 0 To args.Length - 1
                 cmd.Parameters.AddWithValue("p" & i, If(args(i), DBNull.Value))
             Next
-            Return cmd
+            Try
+                Return action(cmd)
+            Catch ex As PostgresException When _transaction IsNot Nothing
+                EndTransaction(False)
+                Throw
+            End Try
         End Function
 
         ''' <summary>
         ''' Runs a query; its parameters are @p0, @p1, ... in the order of args.
         ''' </summary>
         Friend Function Table(sql As String, ParamArray args() As Object) As DataTable
-            Dim result As New DataTable
-            Using reader = Command(sql, args).ExecuteReader()
-                result.Load(reader)
-            End Using
-            Return result
+            Return Run(sql, args, Function(cmd)
+                                      Dim result As New DataTable
+                                      Using reader = cmd.ExecuteReader()
+                                          result.Load(reader)
+                                      End Using
+                                      Return result
+                                  End Function)
         End Function
 
         ''' <summary>
@@ -52,8 +62,8 @@ Namespace GBasic
         ''' </summary>
         Friend Function Execute(sql As String, commit As Boolean, ParamArray args() As Object) As Integer
             If _transaction Is Nothing Then _transaction = _connection.BeginTransaction()
-            Dim count = Command(sql, args).ExecuteNonQuery()
-            If commit AndAlso Not _explicit Then
+            Dim count = Run(sql, args, Function(cmd) cmd.ExecuteNonQuery())
+            If commit AndAlso Not _explicit AndAlso _transaction IsNot Nothing Then
                 _transaction.Commit()
                 _transaction = Nothing
             End If

@@ -268,7 +268,7 @@ Namespace GDta
 
         Friend Function Delete(row As Object, tableName As String, commit As Boolean) As Boolean
             Dim r As Object = row
-            GDb.Execute("DELETE FROM " & tableName & " WHERE Partner_CompanyCode=@p2 AND Partner_Code=@p3 AND Contract_CompanyCode=@p4 AND Contract_Code=@p5", commit, r.Partner_CompanyCode.Value, r.Partner_Code.Value, r.Contract_CompanyCode.Value, r.Contract_Code.Value)
+            GDb.Execute("DELETE FROM " & tableName & " WHERE " & Keys, commit, r.Partner_CompanyCode.Value, r.Partner_Code.Value, r.Contract_CompanyCode.Value, r.Contract_Code.Value)
             Return True
         End Function
     End Module

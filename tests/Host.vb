@@ -1,0 +1,60 @@
+Imports GDta
+Imports Npgsql
+Imports Xunit
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The host's part in the tests: the plug-in started as the host starts it, the sample partner
+''' and contracts of the stand-in database, and SQL to change that data for one test.
+''' </summary>
+Friend Module Host
+    Friend ReadOnly Publisher As New GDTAPublish.GDTAPublisher
+
+    Friend ReadOnly Property GB As GBasic.GGBasic
+        Get
+            Return New GBasic.GBGlobal().GB
+        End Get
+    End Property
+
+    Friend Function Partner() As GPartner
+        Assert.True(Publisher.Init())
+        Dim p As New GPartner
+        Assert.True(p.Find("C1", "P1"))
+        Return p
+    End Function
+
+    Friend Function Contract(code As String) As GPartnerContract
+        Return GPartnerContract.FindAll(Partner()).Single(Function(c) c.Contract_Code.Value = code)
+    End Function
+
+    ''' <summary>
+    ''' Publishes a contract of the sample partner with the partner's configuration, or with
+    ''' config when given; the errors and warnings raised go to errors.
+    ''' </summary>
+    Friend Function Publish(pc As GPartnerContract, Optional errors As List(Of String) = Nothing, Optional config As GPublishConfig = Nothing) As Boolean
+        Dim publisher As New GDTAPublish.GPublisher
+        If config Is Nothing Then publisher.Config.Find(Partner()) Else publisher.Config = config
+        AddHandler publisher.ErrorEvent, Sub(err) errors?.Add(err.Level.ToString() & ": " & err.message.Message)
+        Return publisher.Publish(pc.CashDeskCode.Value, pc)
+    End Function
+
+    ''' <summary>
+    ''' Runs statements on the stand-in database; undo runs after the test body.
+    ''' </summary>
+    Friend Sub WithData(change As String, undo As String, body As Action)
+        Sql(change)
+        Try
+            body()
+        Finally
+            Sql(undo)
+        End Try
+    End Sub
+
+    Friend Function Sql(statement As String) As Object
+        Using connection As New NpgsqlConnection(Configuration.ConfigurationManager.AppSettings("ConnectionString"))
+            connection.Open()
+            Return New NpgsqlCommand(statement, connection).ExecuteScalar()
+        End Using
+    End Function
+End Module
