@@ -100,7 +100,8 @@ Namespace GBasic
         End Sub
 
         ''' <summary>
-        ''' Inserts obj's fields that table has as columns.
+        ''' Inserts obj's fields that table has as columns; False, with the host's last error set, when
+        ''' the database refuses the row.
         ''' </summary>
         Friend Function Insert(obj As Object, tableName As String, commit As Boolean) As Boolean
             Dim columns = Table("SELECT * FROM " & tableName & " WHERE FALSE").Columns
@@ -112,7 +113,12 @@ Namespace GBasic
                 End If
             Next
             Dim marks = Enumerable.Range(0, names.Count).Select(Function(i) "@p" & i)
-            Return Execute("INSERT INTO " & tableName & " (" & String.Join(",", names) & ") VALUES (" & String.Join(",", marks) & ")", commit, values.ToArray()) = 1
+            Try
+                Return Execute("INSERT INTO " & tableName & " (" & String.Join(",", names) & ") VALUES (" & String.Join(",", marks) & ")", commit, values.ToArray()) = 1
+            Catch ex As PostgresException
+                Call New GBGlobal().GB.Error.InitWithString(ex.MessageText, GDeclaration.EErrorLevel.EError, tableName, "AddNew", "", "", 0, "")
+                Return False
+            End Try
         End Function
 
         Private Function FromDb(current As Object, type As Type, value As Object) As Object

@@ -35,7 +35,7 @@ Friend Module Host
     Friend Function Publish(pc As GPartnerContract, Optional errors As List(Of String) = Nothing, Optional config As GPublishConfig = Nothing) As Boolean
         Dim publisher As New GDTAPublish.GPublisher
         If config Is Nothing Then publisher.Config.Find(Partner()) Else publisher.Config = config
-        AddHandler publisher.ErrorEvent, Sub(err) errors?.Add(err.Level.ToString() & ": " & err.message.Message)
+        AddHandler publisher.ErrorEvent, Sub(err) errors?.Add(If(err.Level = GBasic.GDeclaration.EErrorLevel.EError, "error: ", "warning: ") & err.message.Message)
         Return publisher.Publish(pc.CashDeskCode.Value, pc)
     End Function
 
