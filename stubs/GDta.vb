@@ -10,8 +10,12 @@ Namespace GDta.GDeclaration
         EPSTError
     End Enum
 
+    ''' <summary>
+    ''' None: the partner's tickets are not checked by an access control.
+    ''' </summary>
     Public Enum EControlType
         None
+        AccessControl
     End Enum
 
     ''' <summary>

@@ -110,6 +110,7 @@ Namespace GSDControl
 
         Public Enum CategoryEnum
             Any
+            Permission
         End Enum
 
         Public Key As String = ""

@@ -59,3 +59,21 @@ INSERT INTO Price (PriceGroup_CompanyCode, PriceGroup_Code, PeriodType_CompanyCo
   ('C1', 'PG2', 'C1', 'CAL1', 0, 'LOW', 'C1', 'DAY', 1, 45), ('C1', 'PG2', 'C1', 'CAL1', 0, 'HIGH', 'C1', 'DAY', 1, 51),
   ('C1', 'PG2', 'C1', 'CAL1', 0, 'LOW', 'C1', 'WEEK', 1, 225), ('C1', 'PG2', 'C1', 'CAL1', 0, 'HIGH', 'C1', 'WEEK', 1, 255),
   ('C1', 'PG2', 'C1', 'CAL1', 0, 'LOW', 'C1', 'CARD', 1, 5), ('C1', 'PG2', 'C1', 'CAL1', 0, 'HIGH', 'C1', 'CARD', 1, 5);
+
+-- Partner P2 publishes for the access control: contract K3 of C1 (cash desk CD03), and K4 of
+-- company C2, whose access control can't be reached. Its warning mask lets the not-encodable
+-- warning (2) through. The access control controls DAY (days, depot allowed) and WEEK (stored
+-- value) and does not know CARD.
+INSERT INTO Partner VALUES ('C1', 'P2', 'Gate Tours');
+INSERT INTO PartnerConfig VALUES ('C1', 'P2', 1, 2);
+INSERT INTO PartnerLanguage VALUES ('C1', 'P2', 0, 1), ('C1', 'P2', 1, 2);
+INSERT INTO Contract VALUES ('C1', 'K3', 'C1', 'CDM1'), ('C2', 'K4', 'C1', 'CDM2');
+INSERT INTO PartnerContract (Partner_CompanyCode, Partner_Code, Contract_CompanyCode, Contract_Code, CashDeskCode, DepotAllowed) VALUES
+  ('C1', 'P2', 'C1', 'K3', 'CD03', true), ('C1', 'P2', 'C2', 'K4', 'CD04', false);
+INSERT INTO AccessControl VALUES ('C1', true, 'AC-ALPINE'), ('C2', false, 'AC-C2');
+INSERT INTO AccessControlCatalog VALUES ('CD03', 'AC-SHOP-3');
+INSERT INTO AccessLocation VALUES ('C1', 'A1', 'Area', 'Summit area', 'Lifts above 2000 m'), ('C1', 'G1', 'Gate', 'Valley gate', 'Main entrance');
+INSERT INTO AccessProduct VALUES ('C1', 'DAY', 1, 1, 2, 1, true), ('C1', 'WEEK', 1, 3, 2, 6, false);
+INSERT INTO AccessProperty VALUES ('C1', 'DAY', 1, true, 'Entries', '5', 1, 0), ('C1', 'DAY', 1, true, 'Credit', '12.5', 2, 0),
+  ('C1', 'DAY', 1, true, 'PhotoCheck', 'true', 3, 0), ('C1', 'DAY', 1, true, 'Zone', 'A', 0, 0), ('C1', 'DAY', 1, true, 'Turnstile', 'T1', 0, 1),
+  ('C1', 'WEEK', 1, true, 'Points', '6', 1, 0), ('C1', 'DAY', 1, false, 'ProductNo', '1001', 0, 0), ('C1', 'WEEK', 1, false, 'ProductNo', '1006', 0, 0);

@@ -88,3 +88,14 @@ CREATE TABLE Contractor (Partner_CompanyCode text, Partner_Code text, Contract_C
   PRIMARY KEY (Partner_CompanyCode, Partner_Code, Contract_CompanyCode, Contract_Code));
 CREATE TABLE TicketCatalogue (Partner_CompanyCode text, Partner_Code text, Contract_CompanyCode text, Contract_Code text, Catalogue text NOT NULL,
   PRIMARY KEY (Partner_CompanyCode, Partner_Code, Contract_CompanyCode, Contract_Code));
+
+-- The access-control server's answers (stubs/GAccessControl.vb).
+CREATE TABLE AccessControl (CompanyCode text PRIMARY KEY, Reachable boolean NOT NULL, ContractorId text NOT NULL DEFAULT '');
+CREATE TABLE AccessControlCatalog (CashDeskCode text PRIMARY KEY, CatalogId text NOT NULL);
+CREATE TABLE AccessLocation (CompanyCode text, Id text, Type text NOT NULL, Name text NOT NULL, Description text NOT NULL DEFAULT '', PRIMARY KEY (CompanyCode, Id));
+-- DurationType: GSDControl ELawControl; SDRefUnit: ESDRefUnit.
+CREATE TABLE AccessProduct (Ticket_CompanyCode text, Ticket_Code text, Ticket_MinUnit smallint, DurationType int NOT NULL, SDRefUnit int NOT NULL DEFAULT 2,
+  Duration int NOT NULL DEFAULT 1, IsDepotAllowed boolean NOT NULL DEFAULT false, PRIMARY KEY (Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit));
+-- Encoding: a permission encoded on the data carrier, else a property of the product. Type: GDTAProperty.TypeEnum; Category: 0 any, 1 permission.
+CREATE TABLE AccessProperty (Ticket_CompanyCode text, Ticket_Code text, Ticket_MinUnit smallint, Encoding boolean, Key text, Value text NOT NULL, Type int NOT NULL DEFAULT 0,
+  Category int NOT NULL DEFAULT 0, PRIMARY KEY (Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, Encoding, Key));
