@@ -412,7 +412,7 @@ Module MPrinting
             styles.Add(GDTACommon.FontStyleEnum.Italic)
         End If
 
-        If font.Style Is Nothing Then
+        If styles.Count = 0 Then
             styles.Add(GDTACommon.FontStyleEnum.Regular)
         End If
 
@@ -1693,6 +1693,7 @@ Module MPrinting
 
         End If
 
+        If PMI.TextPrintItems IsNot Nothing Then NewPMI.AddRange(PMI.TextPrintItems)
         PMI.TextPrintItems = NewPMI.ToArray()
 
         Return Result
@@ -1984,7 +1985,7 @@ Module MPrinting
                 Case GData.GDeclaration.EFieldDisplayFormat.EFDFHourLong
                     Return "HH:mm:ss"
                 Case GData.GDeclaration.EFieldDisplayFormat.EFDFHourAMPMLong
-                    Return "hh:mm:ss AMPM"
+                    Return "hh:mm:ss tt"
                 Case GData.GDeclaration.EFieldDisplayFormat.EFDFHourCourt
                     Return "HH:mm"
                 Case GData.GDeclaration.EFieldDisplayFormat.EFDFShortMonthYear

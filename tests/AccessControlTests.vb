@@ -10,10 +10,8 @@ Public Class AccessControlTests
     Public Sub ControlledTicketsArePublishedWithTheAccessControlsIdsViewsAndPermissions()
         Dim pc = Contract("K3", "P2")
         Assert.True(Publish(pc))
-        Dim catalogue As New GTicketCatalogue, storedContractor As New GContractor
-        Assert.True(catalogue.Find(pc) And storedContractor.Find(pc))
-        Dim c As New Catalog, k As New Contractor
-        Assert.True(Catalog.Deserialize(catalogue.Catalogue.Value, c) And Contractor.Deserialize(storedContractor.Contractor.Value, k))
+        Dim published = Stored(pc)
+        Dim c = published.Catalog, k = published.Contractor
 
         Assert.Equal("AC-SHOP-3", c.CatalogId)
         Assert.Equal("AC-ALPINE", k.ContractorId)

@@ -42,6 +42,18 @@ Friend Module Host
     ''' <summary>
     ''' Runs statements on the stand-in database; undo runs after the test body.
     ''' </summary>
+    ''' <summary>
+    ''' The catalogue and contractor stored for a contract, read back; Nothing when none is stored.
+    ''' </summary>
+    Friend Function Stored(pc As GPartnerContract) As (Catalog As GDTAPublish.GDTACommon.Catalog, Contractor As GDTAPublish.GDTACommon.Contractor)
+        Dim catalogue As New GTicketCatalogue, contractor As New GContractor
+        If Not catalogue.Find(pc) OrElse Not contractor.Find(pc) Then Return (Nothing, Nothing)
+        Dim c As New GDTAPublish.GDTACommon.Catalog, k As New GDTAPublish.GDTACommon.Contractor
+        Assert.True(GDTAPublish.GDTACommon.Catalog.Deserialize(catalogue.Catalogue.Value, c))
+        Assert.True(GDTAPublish.GDTACommon.Contractor.Deserialize(contractor.Contractor.Value, k))
+        Return (c, k)
+    End Function
+
     Friend Sub WithData(change As String, undo As String, body As Action)
         Sql(change)
         Try

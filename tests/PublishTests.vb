@@ -6,15 +6,6 @@ Imports Xunit
 ''' J6: a contract's catalogue and contractor built from the host's data and stored.
 ''' </summary>
 Public Class PublishTests
-    Private Shared Function Stored(pc As GPartnerContract) As (Catalog As Catalog, Contractor As Contractor)
-        Dim catalogue As New GTicketCatalogue, contractor As New GContractor
-        If Not catalogue.Find(pc) OrElse Not contractor.Find(pc) Then Return (Nothing, Nothing)
-        Dim c As New Catalog, k As New Contractor
-        Assert.True(Catalog.Deserialize(catalogue.Catalogue.Value, c))
-        Assert.True(GDTAPublish.GDTACommon.Contractor.Deserialize(contractor.Contractor.Value, k))
-        Return (c, k)
-    End Function
-
     Private Shared Function PublishedTickets(contractCode As String) As Long
         Return CLng(Sql($"SELECT count(*) FROM PublishedTicket WHERE Contract_Code='{contractCode}'"))
     End Function

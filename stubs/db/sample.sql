@@ -77,3 +77,44 @@ INSERT INTO AccessProduct VALUES ('C1', 'DAY', 1, 1, 2, 1, true), ('C1', 'WEEK',
 INSERT INTO AccessProperty VALUES ('C1', 'DAY', 1, true, 'Entries', '5', 1, 0), ('C1', 'DAY', 1, true, 'Credit', '12.5', 2, 0),
   ('C1', 'DAY', 1, true, 'PhotoCheck', 'true', 3, 0), ('C1', 'DAY', 1, true, 'Zone', 'A', 0, 0), ('C1', 'DAY', 1, true, 'Turnstile', 'T1', 0, 1),
   ('C1', 'WEEK', 1, true, 'Points', '6', 1, 0), ('C1', 'DAY', 1, false, 'ProductNo', '1001', 0, 0), ('C1', 'WEEK', 1, false, 'ProductNo', '1006', 0, 0);
+
+-- Partner P3 publishes for the access-control printers: K5 with print masks (EPT_ACOPOS) and K6 as
+-- OPOS XML (EPT_XML), both through cash desk model CDM3 and its price group PG3. The access control
+-- offers the OPOS format and bar codes are printed.
+INSERT INTO AccessControlFeature VALUES (0);
+UPDATE Config SET UseBarCode = true;
+INSERT INTO Partner VALUES ('C1', 'P3', 'Print Shop');
+INSERT INTO PartnerConfig VALUES ('C1', 'P3', 0, 0);
+INSERT INTO PartnerLanguage VALUES ('C1', 'P3', 0, 1), ('C1', 'P3', 1, 2);
+INSERT INTO Contract VALUES ('C1', 'K5', 'C1', 'CDM3'), ('C1', 'K6', 'C1', 'CDM3');
+INSERT INTO PartnerContract (Partner_CompanyCode, Partner_Code, Contract_CompanyCode, Contract_Code, CashDeskCode, PublishType) VALUES
+  ('C1', 'P3', 'C1', 'K5', 'CD05', 1), ('C1', 'P3', 'C1', 'K6', 'CD06', 2);
+INSERT INTO CashDeskModel VALUES ('C1', 'CDM3', 'Printing desk');
+INSERT INTO CashDeskModelPriceGroup VALUES ('C1', 'CDM3', 'C1', 'PG3', 1);
+INSERT INTO PriceGroup (CompanyCode, Code, Label, Calendar_CompanyCode, Calendar_Code, SortOrder) VALUES ('C1', 'PG3', 'Printed', 'C1', 'CAL1', 3);
+INSERT INTO Price (PriceGroup_CompanyCode, PriceGroup_Code, PeriodType_CompanyCode, PeriodType_Cal, PeriodType_CalType, PeriodType_Code, Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, Price) VALUES
+  ('C1', 'PG3', 'C1', 'CAL1', 0, 'LOW', 'C1', 'DAY', 1, 55), ('C1', 'PG3', 'C1', 'CAL1', 0, 'HIGH', 'C1', 'DAY', 1, 62),
+  ('C1', 'PG3', 'C1', 'CAL1', 0, 'LOW', 'C1', 'WEEK', 1, 280), ('C1', 'PG3', 'C1', 'CAL1', 0, 'HIGH', 'C1', 'WEEK', 1, 320),
+  ('C1', 'PG3', 'C1', 'CAL1', 0, 'LOW', 'C1', 'CARD', 1, 5), ('C1', 'PG3', 'C1', 'CAL1', 0, 'HIGH', 'C1', 'CARD', 1, 5);
+-- The keycard goes with a day pass on the same card, and with a 6-day pass on a card of its own;
+-- a day pass is sold on support S1, whose deposit is the keycard.
+INSERT INTO LinkTicket (PriceGroup_CompanyCode, PriceGroup_Code, Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, Linked_CompanyCode, Linked_Code, Linked_MinUnit, LinkType, IssueOnSameTicket) VALUES
+  ('C1', 'PG3', 'C1', 'DAY', 1, 'C1', 'CARD', 1, 0, true), ('C1', 'PG3', 'C1', 'WEEK', 1, 'C1', 'CARD', 1, 0, false);
+INSERT INTO Support VALUES ('C1', 'S1', 'C1', 'CARD', 1);
+INSERT INTO TicketSupport VALUES ('C1', 'PG3', 'C1', 'DAY', 1, 0, 'C1', 'S1');
+-- F1: keycard layout of the day pass; F2: paper ticket of the 6-day pass; F3: the keycard's own layout.
+INSERT INTO PrintingFormat VALUES ('C1', 'F1', 'Keycard layout', 54, 86, 1, 1, 1), ('C1', 'F2', 'Paper ticket', 80, 200, 3, 3, 1), ('C1', 'F3', 'Keycard', 54, 86, 1, 1, 1);
+INSERT INTO TicketPrintingFormat VALUES ('C1', 'PG3', 'C1', 'DAY', 1, 0, 'C1', 'F1'), ('C1', 'PG3', 'C1', 'WEEK', 1, 0, 'C1', 'F2'), ('C1', 'PG3', 'C1', 'CARD', 1, 0, 'C1', 'F3');
+-- InfoCode 10 ticket label, 32 start date, 33 end date; DisplayFormat 7 dd/MM/yyyy, 10 hh:mm:ss AM/PM; TicketInfoType 5 linked ticket label.
+INSERT INTO TextField (CompanyCode, PrintingFormat_Code, Id, InfoCode, MoreInfo_CompanyCode, MoreInfo_Code, Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, TicketInfoType,
+  Info, ULCase, DisplayFormat, XPos, YPos, YDim, Style, TextColor, BackColor, Font) VALUES
+  ('C1', 'F1', 1, 10, '', '', '', '', NULL, 0, '', 0, 0, 10, 5, 4, 2, 0, 16777215, 'Arial'),
+  ('C1', 'F1', 2, 0, 'C1', 'NAME', '', '', NULL, 0, '', 0, 0, 16, 5, 4, 8, 0, 16777215, ''),
+  ('C1', 'F1', 3, 0, '', '', '', '', NULL, 0, 'have a nice day', 2, 0, 22, 5, 3, 0, 255, 16777215, ''),
+  ('C1', 'F1', 4, 32, '', '', '', '', NULL, 0, '', 0, 7, 28, 5, 3, 1, 0, 16777215, ''),
+  ('C1', 'F1', 5, 33, '', '', '', '', NULL, 0, '', 0, 10, 28, 40, 3, 0, 0, 16777215, ''),
+  ('C1', 'F1', 6, 0, '', '', 'C1', 'CARD', 1, 5, '', 0, 0, 34, 5, 3, 0, 0, 16777215, ''),
+  ('C1', 'F2', 1, 10, '', '', '', '', NULL, 0, '', 0, 0, 10, 10, 6, 2, 0, 16777215, 'Arial'),
+  ('C1', 'F3', 1, 10, '', '', '', '', NULL, 0, '', 0, 0, 10, 5, 4, 0, 0, 16777215, '');
+INSERT INTO PictureField (CompanyCode, PrintingFormat_Code, Id, MoreInfo_Code, XPos, YPos) VALUES ('C1', 'F1', 1, 'PHOTO', 5, 58);
+INSERT INTO BarCode VALUES (255, 0, 5, 150, 20);

@@ -99,3 +99,24 @@ CREATE TABLE AccessProduct (Ticket_CompanyCode text, Ticket_Code text, Ticket_Mi
 -- Encoding: a permission encoded on the data carrier, else a property of the product. Type: GDTAProperty.TypeEnum; Category: 0 any, 1 permission.
 CREATE TABLE AccessProperty (Ticket_CompanyCode text, Ticket_Code text, Ticket_MinUnit smallint, Encoding boolean, Key text, Value text NOT NULL, Type int NOT NULL DEFAULT 0,
   Category int NOT NULL DEFAULT 0, PRIMARY KEY (Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, Encoding, Key));
+
+-- Printing: OPOSUsage GData EOPOSUsage; PrinterType_Code GDevice EPrinterType; OPOSPart 0 begin, 1 page, 2 end (NULL: not an OPOS format).
+CREATE TABLE PrintingFormat (CompanyCode text, Code text, Label text NOT NULL, XDim smallint NOT NULL, YDim smallint NOT NULL, OPOSUsage int NOT NULL DEFAULT 1,
+  PrinterType_Code int NOT NULL DEFAULT 1, OPOSPart int, PRIMARY KEY (CompanyCode, Code));
+-- The formats a ticket of a price group is printed with; PFType: GData EPFType (0 sale, 1 reservation).
+CREATE TABLE TicketPrintingFormat (PriceGroup_CompanyCode text, PriceGroup_Code text, Ticket_CompanyCode text, Ticket_Code text, Ticket_MinUnit smallint, PFType int,
+  PrintingFormat_CompanyCode text, PrintingFormat_Code text, PRIMARY KEY (PriceGroup_CompanyCode, PriceGroup_Code, Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, PFType, PrintingFormat_Code));
+-- InfoCode, TicketInfoType, DisplayFormat, ULCase: GData enums. Style bits 1 inverse, 2 bold, 4 underline, 8 italic; colours are OLE values.
+CREATE TABLE TextField (CompanyCode text, PrintingFormat_Code text, Id int, MoreInfo_CompanyCode text NOT NULL DEFAULT '', MoreInfo_Code text NOT NULL DEFAULT '',
+  Ticket_CompanyCode text NOT NULL DEFAULT '', Ticket_Code text NOT NULL DEFAULT '', Ticket_MinUnit int, Info text NOT NULL DEFAULT '', Advert_Code text NOT NULL DEFAULT '',
+  Font text NOT NULL DEFAULT '', InfoCode int NOT NULL DEFAULT 0, TicketInfoType int NOT NULL DEFAULT 0, DisplayFormat int NOT NULL DEFAULT 0, ULCase int NOT NULL DEFAULT 0,
+  FirstChar int NOT NULL DEFAULT 0, NumberOfChar int NOT NULL DEFAULT 0, XPos int NOT NULL, YPos int NOT NULL, YDim int NOT NULL, WritingDirection int NOT NULL DEFAULT 0,
+  Style int NOT NULL DEFAULT 0, TextColor int NOT NULL DEFAULT 0, BackColor int NOT NULL DEFAULT 16777215, PRIMARY KEY (CompanyCode, PrintingFormat_Code, Id));
+CREATE TABLE PictureField (CompanyCode text, PrintingFormat_Code text, Id int, MoreInfo_Code text NOT NULL DEFAULT '', XPos int NOT NULL, YPos int NOT NULL,
+  Rotation int NOT NULL DEFAULT 0, ZoomX int NOT NULL DEFAULT 0, ZoomY int NOT NULL DEFAULT 0, PRIMARY KEY (CompanyCode, PrintingFormat_Code, Id));
+-- Supports (data carriers) and the deposit ticket sold with each; TicketSupport: the supports a ticket uses in a price group (SupportType: ETicketSupportType).
+CREATE TABLE Support (CompanyCode text, Code text, Ticket_CompanyCode text NOT NULL DEFAULT '', Ticket_Code text NOT NULL DEFAULT '', Ticket_MinUnit int, PRIMARY KEY (CompanyCode, Code));
+CREATE TABLE TicketSupport (PriceGroup_CompanyCode text, PriceGroup_Code text, Ticket_CompanyCode text, Ticket_Code text, Ticket_MinUnit smallint, SupportType int NOT NULL DEFAULT 0,
+  Support_CompanyCode text, Support_Code text, PRIMARY KEY (PriceGroup_CompanyCode, PriceGroup_Code, Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit, Support_CompanyCode, Support_Code));
+-- Where the bar code is printed; GPrinterType 255: any printer.
+CREATE TABLE BarCode (GPrinterType int, GWritingDirection int, GXPos int NOT NULL, GYPos int NOT NULL, GYDim int NOT NULL, PRIMARY KEY (GPrinterType, GWritingDirection));
