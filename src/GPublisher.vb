@@ -821,19 +821,19 @@ Public Class GPublisher
                     ' Each Specified flag takes the return value of GetValue, so a bound is
                     ' published only when the stored text converts.
                     longA.MaxIncludedSpecified = GData.GMoreInfo.GetValue(item.MaxValue.Value, longA.MaxIncluded)
-                    longA.MinIncludedSpecified = GData.GMoreInfo.GetValue(item.MaxValue.Value, longA.MinIncluded)
+                    longA.MinIncludedSpecified = GData.GMoreInfo.GetValue(item.MinValue.Value, longA.MinIncluded)
                     longA = Nothing
                 Case GData.GDeclaration.EMoreInfoType.Unsignedlong
                     attributeTypeDTA = New UnsignedLongAttributeType()
                     Dim ulongA As UnsignedLongAttributeType = DirectCast(attributeTypeDTA, UnsignedLongAttributeType)
                     ulongA.MaxIncludedSpecified = GData.GMoreInfo.GetValue(item.MaxValue.Value, ulongA.MaxIncluded)
-                    ulongA.MinIncludedSpecified = GData.GMoreInfo.GetValue(item.MaxValue.Value, ulongA.MinIncluded)
+                    ulongA.MinIncludedSpecified = GData.GMoreInfo.GetValue(item.MinValue.Value, ulongA.MinIncluded)
                     ulongA = Nothing
                 Case GData.GDeclaration.EMoreInfoType.[Integer]
                     attributeTypeDTA = New IntAttributeType()
                     Dim intA As IntAttributeType = DirectCast(attributeTypeDTA, IntAttributeType)
                     intA.MaxIncludedSpecified = GData.GMoreInfo.GetValue(item.MaxValue.Value, intA.MaxIncluded)
-                    intA.MinIncludedSpecified = GData.GMoreInfo.GetValue(item.MaxValue.Value, intA.MinIncluded)
+                    intA.MinIncludedSpecified = GData.GMoreInfo.GetValue(item.MinValue.Value, intA.MinIncluded)
                     intA = Nothing
                 Case Else
                     InitWarning(EPublishMessages.EMoreInfoTypeNotManaged, item.GetKey, MethodBase.GetCurrentMethod().Name)

@@ -381,6 +381,7 @@ Namespace GData
         Public InfoList_CompanyCode As New GBString
         Public InfoListCode As New GBString
         Public RegExp As New GBString
+        Public MinValue As New GBString
         Public MaxValue As New GBString
         Public DefaultValue As New GBString
         Public MIType As EMoreInfoType

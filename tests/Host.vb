@@ -17,15 +17,15 @@ Friend Module Host
         End Get
     End Property
 
-    Friend Function Partner(Optional code As String = "P1") As GPartner
+    Friend Function Partner(Optional code As String = "P1", Optional companyCode As String = "C1") As GPartner
         Assert.True(Publisher.Init())
         Dim p As New GPartner
-        Assert.True(p.Find("C1", code))
+        Assert.True(p.Find(companyCode, code))
         Return p
     End Function
 
-    Friend Function Contract(code As String, Optional partnerCode As String = "P1") As GPartnerContract
-        Return GPartnerContract.FindAll(Partner(partnerCode)).Single(Function(c) c.Contract_Code.Value = code)
+    Friend Function Contract(code As String, Optional partnerCode As String = "P1", Optional companyCode As String = "C1") As GPartnerContract
+        Return GPartnerContract.FindAll(Partner(partnerCode, companyCode)).Single(Function(c) c.Contract_Code.Value = code)
     End Function
 
     ''' <summary>
@@ -34,7 +34,7 @@ Friend Module Host
     ''' </summary>
     Friend Function Publish(pc As GPartnerContract, Optional errors As List(Of String) = Nothing, Optional config As GPublishConfig = Nothing) As Boolean
         Dim publisher As New GDTAPublish.GPublisher
-        If config Is Nothing Then publisher.Config.Find(Partner(pc.Partner_Code.Value)) Else publisher.Config = config
+        If config Is Nothing Then publisher.Config.Find(Partner(pc.Partner_Code.Value, pc.Partner_CompanyCode.Value)) Else publisher.Config = config
         AddHandler publisher.ErrorEvent, Sub(err) errors?.Add(If(err.Level = GBasic.GDeclaration.EErrorLevel.EError, "error: ", "warning: ") & err.message.Message)
         Return publisher.Publish(pc.CashDeskCode.Value, pc)
     End Function

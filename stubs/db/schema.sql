@@ -66,7 +66,7 @@ CREATE TABLE Price (PriceGroup_CompanyCode text, PriceGroup_Code text, PeriodTyp
   PRIMARY KEY (PriceGroup_CompanyCode, PriceGroup_Code, PeriodType_CompanyCode, PeriodType_Cal, PeriodType_CalType, PeriodType_Code, Ticket_CompanyCode, Ticket_Code, Ticket_MinUnit));
 
 CREATE TABLE MoreInfo (CompanyCode text, Code text, Label text NOT NULL, InfoList_CompanyCode text NOT NULL DEFAULT '', InfoListCode text NOT NULL DEFAULT '', RegExp text NOT NULL DEFAULT '',
-  MaxValue text NOT NULL DEFAULT '', DefaultValue text NOT NULL DEFAULT '', MIType int NOT NULL, FreeEdit boolean NOT NULL DEFAULT false, PRIMARY KEY (CompanyCode, Code));
+  MinValue text NOT NULL DEFAULT '', MaxValue text NOT NULL DEFAULT '', DefaultValue text NOT NULL DEFAULT '', MIType int NOT NULL, FreeEdit boolean NOT NULL DEFAULT false, PRIMARY KEY (CompanyCode, Code));
 CREATE TABLE InfoListItem (CompanyCode text, InfoList_Code text, Code text, Label text NOT NULL, SortOrder int NOT NULL DEFAULT 0, PRIMARY KEY (CompanyCode, InfoList_Code, Code));
 -- LinkType: ELinkTicketType (0 mandatory, 1 optional, 2 recommended).
 CREATE TABLE LinkTicket (PriceGroup_CompanyCode text, PriceGroup_Code text, Ticket_CompanyCode text, Ticket_Code text, Ticket_MinUnit smallint,
