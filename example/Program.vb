@@ -6,7 +6,8 @@ Module Program
     Private ReadOnly Publisher As New GDTAPublish.GDTAPublisher
 
     Function Main(args As String()) As Integer
-        If args.Length < 2 Then
+        Dim needed = If(args.Length = 0, 2, If(args(0) = "language", 2, If(args(0) = "publish", 3, 4)))
+        If args.Length < needed Then
             Console.Error.WriteLine("usage: publish COMPANY PARTNER | print COMPANY PARTNER CONTRACT | texts COMPANY PARTNER CONTRACT | language NAME")
             Return 2
         End If
