@@ -144,8 +144,10 @@ Namespace GBasic
             End Get
         End Property
 
+        ''' <summary>
+        ''' The SQL date literal; the stand-in database reads the same one for every driver type.
+        ''' </summary>
         Public Function DateVBtoSQL(baseType As GDeclaration.EDBDriverType) As String
-            If baseType = GDeclaration.EDBDriverType.ADOJET Then Return Value.ToString("\#MM\/dd\/yyyy HH:mm:ss\#", CultureInfo.InvariantCulture)
             Return Value.ToString("\'yyyy-MM-dd HH:mm:ss\'", CultureInfo.InvariantCulture)
         End Function
 
