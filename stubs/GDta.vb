@@ -179,7 +179,7 @@ Namespace GDta
 
         Public Function DeleteAllPublishedTickets(commit As Boolean) As Boolean
             Dim keys = {Partner_CompanyCode.Value, Partner_Code.Value, Contract_CompanyCode.Value, Contract_Code.Value}
-            Const Tickets As String = "FROM PublishedTicket WHERE Partner_CompanyCode=@p0 AND Partner_Code=@p1 AND Contract_CompanyCode=@p2 AND Contract_Code=@p3"
+            Const Tickets As String = "FROM PublishedTicket WHERE " & PartnerContractRow.Keys
             GDb.Execute("DELETE FROM PublishedProperty WHERE (PublishedTicket_CompanyCode, PublishedTicket_InternalRef) IN (SELECT CompanyCode, InternalRef " & Tickets & ")", False, keys)
             GDb.Execute("DELETE " & Tickets, commit, keys)
             Return True
@@ -252,7 +252,7 @@ Namespace GDta
     ''' Rows keyed by partner and contract, as the stored catalogue, contractor and lock are.
     ''' </summary>
     Friend Module PartnerContractRow
-        Private Const Keys As String = "Partner_CompanyCode=@p0 AND Partner_Code=@p1 AND Contract_CompanyCode=@p2 AND Contract_Code=@p3"
+        Friend Const Keys As String = "Partner_CompanyCode=@p0 AND Partner_Code=@p1 AND Contract_CompanyCode=@p2 AND Contract_Code=@p3"
 
         Friend Sub Copy(pc As GPartnerContract, row As Object)
             Dim target As Object = row
