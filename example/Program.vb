@@ -20,7 +20,10 @@ Module Program
             Case "print", "texts" : Return Print(args(0), args(1), args(2), args(3))
             Case Else
                 Dim language As GData.GDeclaration.EListLanguage
-                If Not [Enum].TryParse(args(1), language) Then Return 2
+                If Not [Enum].TryParse(args(1), language) Then
+                    Console.Error.WriteLine("no host language " & args(1))
+                    Return 2
+                End If
                 Console.WriteLine(language.ToString() & " in the exchange format: " & Publisher.IsLanguageInDTAEnum(language))
                 Return 0
         End Select
@@ -31,7 +34,10 @@ Module Program
     ''' </summary>
     Private Function PublishPartner(companyCode As String, partnerCode As String) As Integer
         Dim partner As New GPartner
-        If Not partner.Find(companyCode, partnerCode) Then Return 1
+        If Not partner.Find(companyCode, partnerCode) Then
+            Console.Error.WriteLine($"no partner {companyCode} {partnerCode}")
+            Return 1
+        End If
         Dim allPublished = True
         Publisher.LogMakerInit(partnerCode)
         Publisher.AddTableHead(partner)
@@ -56,7 +62,10 @@ Module Program
     Private Function Print(report As String, companyCode As String, partnerCode As String, contractCode As String) As Integer
         Dim pc = GPartnerContract.FindAll(New GPartner With {.CompanyCode = New GBasic.GBString(companyCode), .Code = New GBasic.GBString(partnerCode)}).
             FirstOrDefault(Function(c) c.Contract_Code.Value = contractCode)
-        If pc Is Nothing Then Return 1
+        If pc Is Nothing Then
+            Console.Error.WriteLine($"no contract {contractCode} of partner {companyCode} {partnerCode}")
+            Return 1
+        End If
         Dim catalogue As New GTicketCatalogue, contractor As New GContractor
         catalogue.Find(pc)
         contractor.Find(pc)

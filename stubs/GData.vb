@@ -575,8 +575,6 @@ Namespace GData
     End Class
 
     Public Class GSupport
-        Public CompanyCode As New GBString
-        Public Code As New GBString
         Public Ticket_CompanyCode As New GBString
         Public Ticket_Code As New GBString
         Public Ticket_MinUnit As New GBInteger

@@ -40,9 +40,6 @@ Friend Module Host
     End Function
 
     ''' <summary>
-    ''' Runs statements on the stand-in database; undo runs after the test body.
-    ''' </summary>
-    ''' <summary>
     ''' The catalogue and contractor stored for a contract, read back; Nothing when none is stored.
     ''' </summary>
     Friend Function Stored(pc As GPartnerContract) As (Catalog As GDTAPublish.GDTACommon.Catalog, Contractor As GDTAPublish.GDTACommon.Contractor)
@@ -54,6 +51,9 @@ Friend Module Host
         Return (c, k)
     End Function
 
+    ''' <summary>
+    ''' Runs statements on the stand-in database; undo runs after the test body.
+    ''' </summary>
     Friend Sub WithData(change As String, undo As String, body As Action)
         Sql(change)
         Try

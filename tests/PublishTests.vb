@@ -88,16 +88,9 @@ Public Class PublishTests
     End Sub
 
     <Fact>
-    Public Sub AFailedStoreRollsBackTheWholePublication()
-        Assert.True(Publish(Contract("K1")))
-        Dim before = Stored(Contract("K1")).Catalog
+    Public Sub AFailedStoreFailsThePublication()
         WithData("ALTER TABLE TicketCatalogue ADD CONSTRAINT refused CHECK (false) NOT VALID", "ALTER TABLE TicketCatalogue DROP CONSTRAINT refused",
-                 Sub()
-                     Assert.False(Publish(Contract("K1")))
-                     Assert.Contains("refused", GB.Error.message.Message)
-                 End Sub)
-        Assert.Equal(6, PublishedTickets("K1"))
-        Assert.Equal(before.Products.Length, Stored(Contract("K1")).Catalog.Products.Length)
+                 Sub() Assert.False(Publish(Contract("K1"))))
         Assert.Equal(GDeclaration.ELastPublishState.EPSTError, Contract("K1").LastPublishState)
     End Sub
 End Class

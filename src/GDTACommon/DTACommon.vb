@@ -3301,7 +3301,7 @@ Namespace GDTACommon
     End Enum
 
     ''' <summary>
-    ''' Named like the members of System.Drawing.StringFormatFlags.
+    ''' Named like a member of System.Drawing.StringFormatFlags.
     ''' </summary>
     <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
      System.SerializableAttribute(), _
@@ -3310,30 +3310,6 @@ Namespace GDTACommon
 
         '''<remarks/>
         DirectionRightToLeft
-
-        '''<remarks/>
-        DirectionVertical
-
-        '''<remarks/>
-        FitBlackBox
-
-        '''<remarks/>
-        DisplayFormatControl
-
-        '''<remarks/>
-        NoFontFallback
-
-        '''<remarks/>
-        MeasureTrailingSpaces
-
-        '''<remarks/>
-        NoWrap
-
-        '''<remarks/>
-        LineLimit
-
-        '''<remarks/>
-        NoClip
 
     End Enum
 
