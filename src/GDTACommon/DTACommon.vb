@@ -3321,9 +3321,6 @@ Namespace GDTACommon
         '''<remarks/>
         Front
 
-        '''<remarks/>
-        Back
-
     End Enum
 
     <System.CodeDom.Compiler.GeneratedCode("wsdl", "4.8.3928.0"), _
