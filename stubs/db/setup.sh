@@ -8,7 +8,12 @@ if ! command -v pg_ctlcluster >/dev/null; then
 fi
 version=$(ls /usr/lib/postgresql | sort -n | tail -1)
 pg_lsclusters -h | grep -q "^$version main" || pg_createcluster "$version" main >/dev/null
-pg_ctlcluster "$version" main start >/dev/null 2>&1 || true
+# a server killed without a clean shutdown can hold its lock files a while: try until one answers
+for _ in $(seq 60); do
+  pg_ctlcluster "$version" main start >/dev/null 2>&1 || true
+  pg_isready -q -h 127.0.0.1 && break
+  sleep 1
+done
 psql_admin() { su postgres -c "psql -q -v ON_ERROR_STOP=1 $*"; }
 psql_admin "-c \"DROP DATABASE IF EXISTS gdta\""
 psql_admin "-c \"DROP ROLE IF EXISTS gdta\""
