@@ -148,7 +148,7 @@ Public Class GGDTAPublish
             Next
         End If
 
-        For Each Product As Product In lCatalog.Products
+        For Each Product As Product In If(lCatalog.Products, New Product() {})
             'Build the list of links between products and pricing categories 
             Dim LProdPriceCategories As New SortedList(Of String, String)
             If Not Product.PriceCategoryIds Is Nothing Then
@@ -214,6 +214,8 @@ Public Class GGDTAPublish
                     Category = LPriceCategories(sKey.Value)
                     row = vbTab & vbTab & GetLocalizedItemBylanguage(Category.Name, GetDTALanguageCode(GDataGDGlobal_definst.GD.GetLanguageFromString(GGlobal.GBasicGBGlobal_definst.GB.Language)))
                     row = row & " (" & CleanCode(Category.Id) & ")"
+                Else
+                    row = vbTab & vbTab & "Price category not found (" & sKey.Value & ")"
                 End If
 
 

@@ -1376,6 +1376,7 @@ Public Class GPublisher
             End If
 
             Dim ConsumerCategories As New List(Of String)
+            If item.AdditionalProductItem.ConsumerCategoryIds IsNot Nothing Then ConsumerCategories.AddRange(item.AdditionalProductItem.ConsumerCategoryIds)
             ConsumerCategories.Add(lpg.GetConsumerCategoryKey.GetKey)
             item.AdditionalProductItem.ConsumerCategoryIds = ConsumerCategories.ToArray
         Next
@@ -1667,6 +1668,8 @@ Public Class GPublisher
                 Loop
                 rdoResult.Close()
 
+            Else
+                Return False
             End If
         Next
         ' An empty result across all price groups is an error even when every query succeeded.
@@ -2297,6 +2300,10 @@ Public Class GPublisher
         wts.ValidTo = pers.Item(pers.Count).EndDate.Value
         wts.ValidToSpecified = True
 
+        ' A weekday no period reached is not used.
+        For Each day As DayOfWeek In [Enum].GetValues(GetType(DayOfWeek))
+            If Not tmpWeekList.ExistItem(day.ToString()) Then tmpWeekList.Add(New GBasic.GBBoolean(False), day.ToString(), Nothing, Nothing)
+        Next
         Dim daysOfWeek = New List(Of DayOfWeekEnum)()
         If tmpWeekList(DayOfWeek.Sunday.ToString()).Value Then
             daysOfWeek.Add(DayOfWeekEnum.Sunday)

@@ -422,11 +422,12 @@ Module MPricing
             If sameKeys Then
                 listRet = New GPricePeriodList
                 For Each d As Date In list.Keys
-                    ' Null slots of the priority list are filled from the base before combining.
-                    If list(d).MoreUnitPrice.DoubleIsNull Then
+                    ' Null slots of the priority list are filled from the base before combining;
+                    ' a null discount stays null, as in MergeLists.
+                    If list(d).MoreUnitPrice.DoubleIsNull And list.Type <> EPriceGroupType.SpeedPriceGroup Then
                         list(d).MoreUnitPrice.Value = listBase(d).MoreUnitPrice.Value
                     End If
-                    If list(d).Price.DoubleIsNull Then
+                    If list(d).Price.DoubleIsNull And list.Type <> EPriceGroupType.SpeedPriceGroup Then
                         list(d).Price.Value = listBase(d).Price.Value
                     End If
                     list(d).Price.Value = CalculatePrice(list(d).Price.Value, listBase(d).Price.Value, False, (list.Type = EPriceGroupType.SpeedPriceGroup))

@@ -61,7 +61,7 @@ Module MPrinting
                         Dim SupportColl As New List(Of GSupport)
                         ' A ticket with variable support looks up its single support by code;
                         ' otherwise every support used in the price group is scanned. If the
-                        ' lookup fails, no deposit is checked in this pass.
+                        ' lookup fails, no deposit is checked in this pass, which goes on.
                         If tpg.Ticket.VariableSupport.Value Then
                             Dim Support As New GSupport
                             Result = GDataGDGlobal_definst.GD.FindSupport(tpg.Ticket.Support_CompanyCode, tpg.Ticket.Support_Code, Support)
@@ -104,6 +104,7 @@ Module MPrinting
                                 End If
                             Next
                         End If
+                        Result = True
                     End If
 
                     ' The sale pass needs a printable ticket and the reservation pass needs

@@ -33,5 +33,14 @@ Public Class ExchangeFormatTests
 
         Assert.False(Catalog.Deserialize("", back))
         Assert.False(Contractor.Deserialize("", contractorBack))
+
+        ' Clean drops empty arrays, those of the items included, so no empty element is written.
+        Dim cleaned As New Catalog With {.Products = {}, .PriceLists = {New PriceList With {.Id = "P", .PriceListItem = {}}}}
+        Catalog.Clean(cleaned)
+        Assert.Null(cleaned.Products)
+        Assert.Null(cleaned.PriceLists(0).PriceListItem)
+        contractor.SupportedLanguageSet = {}
+        Contractor.Clean(contractor)
+        Assert.Null(contractor.SupportedLanguageSet)
     End Sub
 End Class

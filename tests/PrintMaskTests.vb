@@ -68,6 +68,12 @@ Public Class PrintMaskTests
     End Sub
 
     <Fact>
+    Public Sub AVariableSupportNotFoundOnATicketNotPrintedIsNoFailure()
+        WithData("UPDATE Ticket SET VariableSupport=true WHERE Code='CARD'", "UPDATE Ticket SET VariableSupport=false WHERE Code='CARD'",
+                 Sub() Assert.True(Publish(Contract("K5", "P3"))))
+    End Sub
+
+    <Fact>
     Public Sub OposXmlPublishesTheBarcodeChipTypeButNoMasks()
         Dim pc = Contract("K6", "P3")
         Assert.True(Publish(pc))

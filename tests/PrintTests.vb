@@ -34,6 +34,11 @@ Public Class PrintTests
         Assert.Equal(vbTab & vbTab & vbTab & " ATTRIBUTE : PRULE", lines(day + 5))
         Assert.Equal(vbTab & vbTab & "Reduced (PG2) TODAY_SEASON_PRICE", lines(day + 6))
         Assert.Contains(vbTab & "MERCHANDIZE" & vbTab & "Keycard (CARD1)", lines)
+
+        Dim xml As String = Nothing
+        Assert.True(GDTAPublish.GDTACommon.Catalog.Serialize(New GDTAPublish.GDTACommon.Catalog With {.CatalogId = "CD01"}, xml))
+        Assert.True(Publisher.PrintDetailledCatalogue(New GTicketCatalogue(Contract("K1"), xml), contractor))
+        Assert.Equal({"Alpine Lifts P1 K1", "", "Based on sale profile : CDM1", ""}, IO.File.ReadAllLines(Report))
     End Sub
 
     <Fact>

@@ -74,6 +74,10 @@ Public Class PublishTests
         WithData("UPDATE Currency SET CodeIso=''", "UPDATE Currency SET CodeIso='EUR'", Sub() AssertFails("K1", 8))
         WithData("DELETE FROM CashDeskModelPriceGroup WHERE CashDeskModel_Code='CDM2'", "INSERT INTO CashDeskModelPriceGroup VALUES ('C1', 'CDM2', 'C1', 'PG1', 1)", Sub() AssertFails("K2", 6))
         WithData("UPDATE Ticket SET TaxCode='' WHERE Code='WEEK'", "UPDATE Ticket SET TaxCode='VAT' WHERE Code='WEEK'", Sub() AssertFails("K1", 4))
+        ' The ticket query of the first price group fails, that of the second does not.
+        WithData("UPDATE PriceGroup SET Group_CompanyCode='C1', Group_Type='Group', Group_Code='G1' WHERE Code='PG1'; ALTER TABLE GroupTicket RENAME TO GroupTicketAway",
+                 "ALTER TABLE GroupTicketAway RENAME TO GroupTicket; UPDATE PriceGroup SET Group_CompanyCode='', Group_Type='', Group_Code='' WHERE Code='PG1'",
+                 Sub() Assert.False(Publish(Contract("K1"))))
     End Sub
 
     <Fact>

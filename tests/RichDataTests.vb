@@ -82,6 +82,9 @@ Public Class RichDataTests
         Assert.Equal({45D, 75D}, {1, 2}.Select(Function(u) Amounts(c, $"C3-GDAY{u}-C3-MIX_Price")))
         Assert.Equal(25D, Amounts(c, "C3-GKID1-C3-MIX_Price"))
         Assert.Equal(8D, Amounts(c, "C3-GINS2-C3-BASE_Price"))
+        ' Without a more-unit discount the discounted price is scaled to the usage.
+        WithData("UPDATE Price SET DiscountMoreUnitPrice=NULL WHERE PriceGroup_Code='SPEED'", "UPDATE Price SET DiscountMoreUnitPrice=20 WHERE PriceGroup_Code='SPEED'",
+                 Sub() Assert.Equal(80D, Amounts(Published("K7"), "C3-GDAY2-C3-SPEED_Price")))
     End Sub
 
     <Fact>
@@ -103,5 +106,7 @@ Public Class RichDataTests
         Assert.False(periods.ContainsKey("C3-ODD"))
         Assert.Equal("C3-WEEKLY", DirectCast(Product(c, "C3-VALW1"), TicketProduct).IssueValidityPeriodId)
         Assert.Contains("warning: The validity calendar is too complex (33)", warnings)
+        WithData("UPDATE Period SET Calendar_Code='AWAY' WHERE Calendar_Code='WEEKLY' AND InternalRef>2", "UPDATE Period SET Calendar_Code='WEEKLY' WHERE Calendar_Code='AWAY'",
+                 Sub() Assert.Equal({DayOfWeekEnum.Monday, DayOfWeekEnum.Wednesday}, DirectCast(Published("K8").TimePeriods.Single(Function(p) p.Id = "C3-WEEKLY"), WeekdayTimePeriodSeries).Weekdays))
     End Sub
 End Class

@@ -384,10 +384,9 @@ Namespace GDTACommon
         ' and walks into the items and nested objects of this namespace.
         Public Shared Sub Clean(ByVal o As Object)
             For Each pi In o.GetType.GetProperties
-                ' Only properties whose type is in System.Collections.Generic are emptied here.
-                ' Array properties have a type in the System namespace, so they fall through to
-                ' the ElseIf, which also does not match them.
-                If pi.PropertyType.Namespace.StartsWith("System.Collections.Generic") Then
+                ' Only arrays and properties whose type is in System.Collections.Generic are
+                ' emptied here.
+                If pi.PropertyType.IsArray OrElse pi.PropertyType.Namespace.StartsWith("System.Collections.Generic") Then
                     'all properties in this namespace *have* to be list-like
                     If GetType(System.Collections.IEnumerable).IsAssignableFrom(pi.PropertyType) Then
                         Dim ie As System.Collections.IEnumerable = TryCast(pi.GetValue(o, Nothing), System.Collections.IEnumerable)

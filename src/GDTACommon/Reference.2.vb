@@ -1042,9 +1042,9 @@ Public Class Catalog
 
         For Each p As PropertyInfo In prop
 
-            ' The test uses the declared property type. Only types in System.Collections.Generic,
-            ' such as List(Of T), take this branch.
-            If p.PropertyType.Namespace.StartsWith("System.Collections.Generic") Then
+            ' The test uses the declared property type. Arrays and types in
+            ' System.Collections.Generic, such as List(Of T), take this branch.
+            If p.PropertyType.IsArray OrElse p.PropertyType.Namespace.StartsWith("System.Collections.Generic") Then
                 If GetType(IEnumerable).IsAssignableFrom(p.PropertyType) Then
                     ' A property holding Nothing gives Nothing here and is skipped.
                     Dim l As IEnumerable = TryCast(p.GetValue(o, Nothing), IEnumerable)
