@@ -38,8 +38,8 @@ Friend Module MLog
 
                 debugMsg = New Text.StringBuilder
                 ' Start and end dates are read without a check, so every period needs both set.
-                debugMsg.Append("      " & item.Value.StartDate.Value.ToString("dd/MM/yy hh:mm:ss") & "   ")
-                debugMsg.Append(item.Value.EndDate.Value.ToString("dd/MM/yy hh:mm:ss") & "   ")
+                debugMsg.Append("      " & item.Value.StartDate.Value.ToString("dd/MM/yy HH:mm:ss") & "   ")
+                debugMsg.Append(item.Value.EndDate.Value.ToString("dd/MM/yy HH:mm:ss") & "   ")
 
                 If list.Type = GDeclaration.EPriceGroupType.PriceByKVA Then
 

@@ -152,17 +152,15 @@ Namespace GDTACommon
                 ' The field keeps the value as assigned, and the conversion runs on every read. A
                 ' Local or Unspecified value is treated as local time, so 12:00 Local in a UTC+1
                 ' zone reads back as 11:00 Utc. Writing a read value back stores that UTC form,
-                ' and when the offset is not zero this also sets ValidFromSpecified.
+                ' and unless the field already held it, this also sets ValidFromSpecified.
                 Return Me.validFromField.ToUniversalTime()
             End Get
             Set
-                ' Date.Compare compares ticks only and ignores Kind. Assigning the same clock time
-                ' with another Kind therefore keeps the old value and its Kind, and the getter
-                ' goes on converting it as before. Example: the field holds 10:00 Local, and
-                ' assigning 10:00 Utc changes nothing. An equal value also leaves
-                ' ValidFromSpecified untouched, so assigning the default date 0001-01-01 00:00 to
-                ' a fresh instance does not mark it specified, and the element is not written.
-                If (Date.Compare(Me.validFromField, value) <> 0) Then
+                ' Date.Compare compares ticks only and ignores Kind, so Kind is compared too. An
+                ' equal value, same ticks and Kind, leaves ValidFromSpecified untouched, so
+                ' assigning the default date 0001-01-01 00:00 to a fresh instance does not mark it
+                ' specified, and the element is not written.
+                If (Date.Compare(Me.validFromField, value) <> 0) OrElse Me.validFromField.Kind <> value.Kind Then
                     Me.validFromField = value
                     ' A differing date turns the flag on, but no assignment here turns it off
                     ' again. Only ValidFromSpecified = False drops the element from the XML.
@@ -178,9 +176,9 @@ Namespace GDTACommon
                 Return Me.validToField.ToUniversalTime()
             End Get
             Set
-                ' Same Kind-ignoring comparison as ValidFrom. An equal value, including the
+                ' Same comparison as ValidFrom. An equal value, including the
                 ' default date on a fresh instance, leaves ValidToSpecified unchanged.
-                If (Date.Compare(Me.validToField, value) <> 0) Then
+                If (Date.Compare(Me.validToField, value) <> 0) OrElse Me.validToField.Kind <> value.Kind Then
                     Me.validToField = value
                     Me.validToFieldSpecified = True
                 End If
@@ -199,9 +197,8 @@ Namespace GDTACommon
                 Return Me.startTimeField.ToUniversalTime()
             End Get
             Set
-                ' Same comparison as ValidFrom: only ticks count, so a value differing only in
-                ' Kind is ignored.
-                If (Date.Compare(Me.startTimeField, value) <> 0) Then
+                ' Same comparison as ValidFrom.
+                If (Date.Compare(Me.startTimeField, value) <> 0) OrElse Me.startTimeField.Kind <> value.Kind Then
                     Me.startTimeField = value
                 End If
             End Set
@@ -214,7 +211,7 @@ Namespace GDTACommon
                 Return Me.endTimeField.ToUniversalTime()
             End Get
             Set
-                If (Date.Compare(Me.endTimeField, value) <> 0) Then
+                If (Date.Compare(Me.endTimeField, value) <> 0) OrElse Me.endTimeField.Kind <> value.Kind Then
                     Me.endTimeField = value
                 End If
             End Set
@@ -354,9 +351,8 @@ Namespace GDTACommon
                 Return Me.startField.ToUniversalTime()
             End Get
             Set
-                ' Date.Compare ignores Kind, so assigning the same ticks with another Kind keeps
-                ' the stored Kind.
-                If (Date.Compare(Me.startField, value) <> 0) Then
+                ' Date.Compare ignores Kind, so Kind is compared too.
+                If (Date.Compare(Me.startField, value) <> 0) OrElse Me.startField.Kind <> value.Kind Then
                     Me.startField = value
                 End If
             End Set
@@ -371,8 +367,8 @@ Namespace GDTACommon
                 Return Me.endField.ToUniversalTime()
             End Get
             Set
-                ' Same Kind-ignoring comparison as Start.
-                If (Date.Compare(Me.endField, value) <> 0) Then
+                ' Same comparison as Start.
+                If (Date.Compare(Me.endField, value) <> 0) OrElse Me.endField.Kind <> value.Kind Then
                     Me.endField = value
                 End If
             End Set
