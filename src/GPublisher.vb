@@ -102,7 +102,7 @@ Public Class GPublisher
     ''' Clears the running flag. If no lock row exists yet, one is created with
     ''' PublicationRunning False.
     ''' </summary>
-    Private Function UnCatalog(ByVal pc As GPartnerContract) As Boolean
+    Private Function UnlockCatalog(ByVal pc As GPartnerContract) As Boolean
         Dim catalogLock As New GpartnerContractLock
         If catalogLock.Find(pc.Partner_CompanyCode, pc.Partner_Code, pc.Contract_CompanyCode, pc.Contract_Code) = False Then
             catalogLock.Partner_CompanyCode.Value = pc.Partner_CompanyCode.Value
@@ -149,7 +149,7 @@ Public Class GPublisher
                 GGDta.EndTransaction(bSuccess)
             End If
         Finally
-            UnCatalog(Me._pc)
+            UnlockCatalog(Me._pc)
         End Try
         Return bSuccess
     End Function
@@ -855,18 +855,18 @@ Public Class GPublisher
                 ' PosInt and PosDecimal have a minimum of 0 included and no maximum.
                 Case GetAttributeTypeId(GSDControl.GDTAProperty.TypeEnum.Integer)
                     attributeTypeDTA = New IntAttributeType()
-                    Dim tmp As IntAttributeType = CType(attributeTypeDTA, IntAttributeType)
-                    tmp.MinIncluded = 0
-                    tmp.MinIncludedSpecified = True
-                    tmp.MaxIncludedSpecified = False
-                    tmp.Description = Localization_GetLocalizedTexts(languageList, "A simple positive integer")
+                    Dim intA As IntAttributeType = CType(attributeTypeDTA, IntAttributeType)
+                    intA.MinIncluded = 0
+                    intA.MinIncludedSpecified = True
+                    intA.MaxIncludedSpecified = False
+                    intA.Description = Localization_GetLocalizedTexts(languageList, "A simple positive integer")
                 Case GetAttributeTypeId(GSDControl.GDTAProperty.TypeEnum.Decimal)
                     attributeTypeDTA = New DecimalAttributeType()
-                    Dim tmp As DecimalAttributeType = CType(attributeTypeDTA, DecimalAttributeType)
-                    tmp.MinIncluded = 0D
-                    tmp.MinIncludedSpecified = True
-                    tmp.MaxIncludedSpecified = False
-                    tmp.Description = Localization_GetLocalizedTexts(languageList, "A simple positive decimal")
+                    Dim decimalA As DecimalAttributeType = CType(attributeTypeDTA, DecimalAttributeType)
+                    decimalA.MinIncluded = 0D
+                    decimalA.MinIncludedSpecified = True
+                    decimalA.MaxIncludedSpecified = False
+                    decimalA.Description = Localization_GetLocalizedTexts(languageList, "A simple positive decimal")
                 Case GetAttributeTypeId(GSDControl.GDTAProperty.TypeEnum.Boolean)
                     attributeTypeDTA = New BooleanAttributeType()
                     attributeTypeDTA.Description = Localization_GetLocalizedTexts(languageList, "A simple boolean")
@@ -934,12 +934,12 @@ Public Class GPublisher
 
 
         Dim consumerCategories As New List(Of String)
-        For Each tmper As GTmpKey In productTMP.ConsumerCategoryList
-            consumerCategories.Add(tmper.GetKey)
+        For Each consumerCategory As GTmpKey In productTMP.ConsumerCategoryList
+            consumerCategories.Add(consumerCategory.GetKey)
         Next
         Dim priceCategories As New List(Of String)
-        For Each tmper As GTmpKey In productTMP.PriceCategoryList
-            priceCategories.Add(tmper.GetKey)
+        For Each priceCategory As GTmpKey In productTMP.PriceCategoryList
+            priceCategories.Add(priceCategory.GetKey)
         Next
         productIn.ConsumerCategoryIds = consumerCategories.ToArray
         productIn.PriceCategoryIds = priceCategories.ToArray
@@ -1656,12 +1656,12 @@ Public Class GPublisher
                     ' Example: MinUnit 1 and MaxUnit 3 give usages 1, 2 and 3, all keeping
                     ' MinUnit 1.
                     For i As Short = TMPminUnit To TMPmaxUnit
-                        Dim tmper As New GTmpTicket()
-                        tmper.CompanyCode.Value = TMPcompanyCodeStr.Value
-                        tmper.Code.Value = TMPCodeStr.Value
-                        tmper.MinUnit = TMPminUnit
-                        tmper.Usage = i
-                        Dim tpg As New GTmpTicketPriceGroup(tmper, pg)
+                        Dim ticket As New GTmpTicket()
+                        ticket.CompanyCode.Value = TMPcompanyCodeStr.Value
+                        ticket.Code.Value = TMPCodeStr.Value
+                        ticket.MinUnit = TMPminUnit
+                        ticket.Usage = i
+                        Dim tpg As New GTmpTicketPriceGroup(ticket, pg)
                         tpgList.Add(tpg, Nothing, Nothing, Nothing)
                     Next
                     rdoResult.MoveNext()

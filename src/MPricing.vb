@@ -146,7 +146,7 @@ Module MPricing
         MLog.Log(GBasicCS.TraceLevel.EImpExpRequest, newList)
 
         ' Runs after Compact, so only ends still at minute 58 after the steps above are moved.
-        GrosseMerde(newList)
+        AddMinuteToEndsAt58(newList)
         MLog.Log(GBasicCS.TraceLevel.EImpExpRequest, "   Addition of minutes for " & tpg.Ticket.GetKey)
         MLog.Log(GBasicCS.TraceLevel.EImpExpRequest, newList)
 
@@ -179,7 +179,7 @@ Module MPricing
     ''' Any end at minute 58 of an hour moves one minute later, so 10:58 becomes 10:59. Other ends
     ''' are not changed.
     ''' </summary>
-    Private Sub GrosseMerde(ByRef list As GPricePeriodList)
+    Private Sub AddMinuteToEndsAt58(ByRef list As GPricePeriodList)
         For Each item As KeyValuePair(Of Date, GPricePeriod) In list
             If item.Value.EndDate.Value.Minute = 58 Then
                 item.Value.EndDate.Value = item.Value.EndDate.Value.AddMinutes(1)
@@ -356,23 +356,23 @@ Module MPricing
                     End If
                     RdoPeriod.MoveNext()
                 Loop
-                Dim hh As String
+                Dim defaultPriceLine As String
 
-                hh = "         Default price ["
+                defaultPriceLine = "         Default price ["
                 If list.DefaultPrice.DoubleIsNull Then
-                    hh = hh & "NULL"
+                    defaultPriceLine = defaultPriceLine & "NULL"
                 Else
-                    hh = hh & list.DefaultPrice.Value.ToString
+                    defaultPriceLine = defaultPriceLine & list.DefaultPrice.Value.ToString
                 End If
-                hh = hh & "]  More Unit["
+                defaultPriceLine = defaultPriceLine & "]  More Unit["
                 If list.DefaultMoreUnitPrice.DoubleIsNull Then
-                    hh = hh & "NULL"
+                    defaultPriceLine = defaultPriceLine & "NULL"
                 Else
-                    hh = hh & list.DefaultMoreUnitPrice.Value.ToString
+                    defaultPriceLine = defaultPriceLine & list.DefaultMoreUnitPrice.Value.ToString
                 End If
-                hh = hh & "]"
+                defaultPriceLine = defaultPriceLine & "]"
 
-                MLog.Log(GBasicCS.TraceLevel.EImpExpRequest, hh)
+                MLog.Log(GBasicCS.TraceLevel.EImpExpRequest, defaultPriceLine)
 
                 If Not RdoPeriod Is Nothing Then RdoPeriod.Close()
             End If
@@ -460,10 +460,10 @@ Module MPricing
         ' the first comparison with a list1 key normally fails.
         Dim dPrecedent1 As Date = Now
         Dim newPrice As GBDouble = New GBDouble
-        Dim d4 As New GBDouble
+        Dim nullPrice As New GBDouble
         Dim dMoreUnit As Double
 
-        d4.SetNull()
+        nullPrice.SetNull()
 
         listRet = New GPricePeriodList
 
@@ -537,8 +537,8 @@ Module MPricing
                                         PriceP1.Price.Value = CalculatePrice(list1(dBase1).Price.Value, period.Value.Price.Value, BaseOn1, discount)
                                         PriceP1.MoreUnitPrice.Value = CalculatePrice(list1(dBase1).MoreUnitPrice.Value, period.Value.MoreUnitPrice.Value, BaseOn1, discount)
                                     Else
-                                        PriceP1.Price.Value = CalculatePrice(d4.Value, period.Value.Price.Value, BaseOn1, discount)
-                                        PriceP1.MoreUnitPrice.Value = CalculatePrice(d4.Value, period.Value.MoreUnitPrice.Value, BaseOn1, discount)
+                                        PriceP1.Price.Value = CalculatePrice(nullPrice.Value, period.Value.Price.Value, BaseOn1, discount)
+                                        PriceP1.MoreUnitPrice.Value = CalculatePrice(nullPrice.Value, period.Value.MoreUnitPrice.Value, BaseOn1, discount)
                                     End If
                                     listRet.Add(PriceP1.StartDate.Value, PriceP1)
                                     PriceP1 = New GPricePeriod

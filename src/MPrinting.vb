@@ -1605,20 +1605,20 @@ Module MPrinting
             If TF.MoreInfo_Code.Value = "CTNUM" AndAlso
                 TF.TicketInfoType <> GData.GDeclaration.ETicketInfoType.ITNone Then
 
-                Dim BraceholderField As GDTACommon.TextPrintItemPlaceHolder = New GDTACommon.TextPrintItemPlaceHolder()
+                Dim PlaceHolderField As GDTACommon.TextPrintItemPlaceHolder = New GDTACommon.TextPrintItemPlaceHolder()
                 Select Case TF.TicketInfoType
 
                     Case GData.GDeclaration.ETicketInfoType.ITDataCarrierChipId
-                        BraceholderField.PlaceHolder = GDTACommon.TextPlaceHolderEnum.DataCarrierChipId
-                        NewPMI.Add(BraceholderField)
+                        PlaceHolderField.PlaceHolder = GDTACommon.TextPlaceHolderEnum.DataCarrierChipId
+                        NewPMI.Add(PlaceHolderField)
 
                     Case GData.GDeclaration.ETicketInfoType.ITDataCarrierSerialNumber
-                        BraceholderField.PlaceHolder = GDTACommon.TextPlaceHolderEnum.DataCarrierSerialNumber
-                        NewPMI.Add(BraceholderField)
+                        PlaceHolderField.PlaceHolder = GDTACommon.TextPlaceHolderEnum.DataCarrierSerialNumber
+                        NewPMI.Add(PlaceHolderField)
 
                     Case GData.GDeclaration.ETicketInfoType.ITDataCarrierLuhnNumber
-                        BraceholderField.PlaceHolder = GDTACommon.TextPlaceHolderEnum.DataCarrierLuhnNumber
-                        NewPMI.Add(BraceholderField)
+                        PlaceHolderField.PlaceHolder = GDTACommon.TextPlaceHolderEnum.DataCarrierLuhnNumber
+                        NewPMI.Add(PlaceHolderField)
                     Case Else
                         LinkedTicketField = New GDTACommon.TextPrintItemAttributeName()
                         LinkedTicketField.AttributeKey = TF.MoreInfo_CompanyCode.Value & "-" & TF.MoreInfo_Code.Value
