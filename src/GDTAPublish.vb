@@ -117,7 +117,6 @@ Friend Class XmlManager
             ' and the result is False.
             Dim x As New System.Xml.Serialization.XmlSerializer(_Type)
             x.Serialize(xtw, obj)
-            ms = xtw.BaseStream
             Dim enc As New Text.UTF8Encoding
             xml = enc.GetString(ms.ToArray)
             If Asc(Left(xml, 1)) = Asc("?") Then

@@ -233,12 +233,10 @@ Public Class GPublisher
     End Function
 
     ''' <summary>
-    ''' Fills contractorResult in place and then publishes the catalogue into catalogDTA.
-    ''' Setting the local variable to Nothing at the end leaves the caller's objects filled.
+    ''' Fills contractorDTA in place and then publishes the catalogue into catalogDTA.
     ''' </summary>
-    Private Function PublishContractor(ByVal catalogTMP As GTmpCatalog, ByRef contractorResult As Contractor, ByRef catalogDTA As Catalog) As Boolean
+    Private Function PublishContractor(ByVal catalogTMP As GTmpCatalog, ByRef contractorDTA As Contractor, ByRef catalogDTA As Catalog) As Boolean
         Dim ErrorInfo As String = ""
-        Dim contractorDTA As Contractor = contractorResult
 
         ' The contract company code is the default id; access control, when configured,
         ' replaces it with its own id.
@@ -360,7 +358,6 @@ Public Class GPublisher
         contractorDTA.Season.NextSeasonEndDate = contractorDTA.Season.ActualSeasonEndDate.AddYears(1)
 
         bSuccess = Me.PublishCatalog(MyBase._config.SupportedLanguages, catalogTMP, catalogDTA)
-        contractorDTA = Nothing
 
         Return bSuccess
     End Function
@@ -431,21 +428,20 @@ Public Class GPublisher
         Dim EndNbr As Integer
         Dim bSuccess As Boolean = True
         Dim defaultLanguage As LanguageCodeEnum = GetDTALanguageCode(GGlobal.GDataGDGlobal_definst.GD.DefaultLanguage)
-        Dim catalogIn As Catalog = catalogDTA
 
-        catalogIn.SwissTaxCalculationMode = False
+        catalogDTA.SwissTaxCalculationMode = False
         ' The cash desk code is the default catalogue id; access control, when configured,
         ' replaces it.
-        catalogIn.CatalogId = Me._cashDeskCode
+        catalogDTA.CatalogId = Me._cashDeskCode
 
         If MyBase._config.ACType <> GDta.GDeclaration.EControlType.None Then
             MLog.Log(GBasicCS.TraceLevel.TRC, "PublishCatalog: CurrentAccessControl.GetDTACatalogId")
             If Me.ConnectCurrentAccessControl = False Then
                 Return False
             End If
-            catalogIn.CatalogId = GAccessControl.CurrentAccessControl.GetDTACatalogId(Me._cashDeskCode)
+            catalogDTA.CatalogId = GAccessControl.CurrentAccessControl.GetDTACatalogId(Me._cashDeskCode)
         End If
-        If String.IsNullOrEmpty(catalogIn.CatalogId) Then
+        If String.IsNullOrEmpty(catalogDTA.CatalogId) Then
             InitError(EPublishMessages.EDataIsUnknowOrEmpty, "CatalogId", MethodBase.GetCurrentMethod().Name)
             Return False
         End If
@@ -469,7 +465,7 @@ Public Class GPublisher
                     Return False
                 End If
             Next
-            catalogIn.PrintMasks = printMasks.ToArray
+            catalogDTA.PrintMasks = printMasks.ToArray
 
             ' Printing attributes are moved only after all print masks are built from them.
             MPrinting.MovePrintingAttributes(catalogTMP.ProducList)
@@ -480,18 +476,18 @@ Public Class GPublisher
         ' Empty sections are set to Nothing rather than to an empty array; the same pattern is
         ' used for every section below.
         If ticketMedias.Count > 0 Then
-            catalogIn.TicketMedias = ticketMedias.ToArray
+            catalogDTA.TicketMedias = ticketMedias.ToArray
         Else
-            catalogIn.TicketMedias = Nothing
+            catalogDTA.TicketMedias = Nothing
         End If
 
         If bSuccess Then
             Dim taxList As New List(Of TaxRate)
             bSuccess = Me.PublishTaxList(catalogTMP.TaxList, languageList, taxList)
             If taxList.Count > 0 Then
-                catalogIn.TaxRates = taxList.ToArray
+                catalogDTA.TaxRates = taxList.ToArray
             Else
-                catalogIn.TaxRates = Nothing
+                catalogDTA.TaxRates = Nothing
             End If
         End If
 
@@ -510,9 +506,9 @@ Public Class GPublisher
             Dim attributeTypeList As New List(Of AttributeType)
             bSuccess = PublishAttributeTypeList(catalogTMP.MoreInfoList, catalogTMP.AttributeTypeList, defaultLanguage, languageList, attributeTypeList)
             If attributeTypeList.Count > 0 Then
-                catalogIn.AttributeTypes = attributeTypeList.ToArray
+                catalogDTA.AttributeTypes = attributeTypeList.ToArray
             Else
-                catalogIn.AttributeTypes = Nothing
+                catalogDTA.AttributeTypes = Nothing
             End If
         End If
 
@@ -520,9 +516,9 @@ Public Class GPublisher
             Dim consumerCategoryList As New List(Of Category)
             bSuccess = PublishConsumerCategoryList(catalogTMP.ConsumerCategoryList, languageList, consumerCategoryList)
             If consumerCategoryList.Count > 0 Then
-                catalogIn.ConsumerCategories = consumerCategoryList.ToArray
+                catalogDTA.ConsumerCategories = consumerCategoryList.ToArray
             Else
-                catalogIn.ConsumerCategories = Nothing
+                catalogDTA.ConsumerCategories = Nothing
             End If
         End If
 
@@ -530,9 +526,9 @@ Public Class GPublisher
             Dim productCategoryList As New List(Of Category)
             bSuccess = PublishProductCategoryList(catalogTMP.ProductCategoryList, languageList, productCategoryList)
             If productCategoryList.Count > 0 Then
-                catalogIn.ProductCategories = productCategoryList.ToArray
+                catalogDTA.ProductCategories = productCategoryList.ToArray
             Else
-                catalogIn.ProductCategories = Nothing
+                catalogDTA.ProductCategories = Nothing
             End If
         End If
 
@@ -540,9 +536,9 @@ Public Class GPublisher
             Dim validityCategoryList As New List(Of ValidityCategory)
             bSuccess = PublishValidityCategoryList(catalogTMP.ValidityCategoryList, languageList, validityCategoryList)
             If validityCategoryList.Count > 0 Then
-                catalogIn.ValidityCategories = validityCategoryList.ToArray
+                catalogDTA.ValidityCategories = validityCategoryList.ToArray
             Else
-                catalogIn.ValidityCategories = Nothing
+                catalogDTA.ValidityCategories = Nothing
             End If
         End If
 
@@ -551,9 +547,9 @@ Public Class GPublisher
             bSuccess = PublishPriceCategoryList(catalogTMP.PriceGroupList, languageList, priceCategoryList)
 
             If priceCategoryList.Count > 0 Then
-                catalogIn.PriceCategories = priceCategoryList.ToArray
+                catalogDTA.PriceCategories = priceCategoryList.ToArray
             Else
-                catalogIn.PriceCategories = Nothing
+                catalogDTA.PriceCategories = Nothing
             End If
         End If
 
@@ -561,9 +557,9 @@ Public Class GPublisher
             Dim timePeriodList As New List(Of TimePeriod)
             bSuccess = PublishTimePeriods(catalogTMP, languageList, timePeriodList)
             If timePeriodList.Count > 0 Then
-                catalogIn.TimePeriods = timePeriodList.ToArray
+                catalogDTA.TimePeriods = timePeriodList.ToArray
             Else
-                catalogIn.TimePeriods = Nothing
+                catalogDTA.TimePeriods = Nothing
             End If
         End If
 
@@ -592,18 +588,16 @@ Public Class GPublisher
                 End If
                 productList.Add(productDTA)
             Next
-            catalogIn.Products = productList.ToArray
+            catalogDTA.Products = productList.ToArray
         End If
 
         If bSuccess Then
             ' _priceLists stays unset when empty, unlike the other sections, which are set to
             ' Nothing.
             If _priceLists.Count > 0 Then
-                catalogIn.PriceLists = _priceLists.ToArray
+                catalogDTA.PriceLists = _priceLists.ToArray
             End If
         End If
-
-        catalogIn = Nothing
 
         Return bSuccess
     End Function
@@ -899,7 +893,6 @@ Public Class GPublisher
                                      ByRef productDTA As Product) As Boolean
         Dim ErrorInfo As String = ""
         MLog.LogTitle("Publish product " & productTMP.GetKey)
-        Dim productIn As Product = productDTA
         Dim calculationSettings As New List(Of CalculationSetting)
         Dim priceMaps As New List(Of PriceMap)
         Dim attributeMapItems As New List(Of AttributeMapItem)
@@ -916,21 +909,21 @@ Public Class GPublisher
             End If
         Next
 
-        productIn.CalculationSettings = calculationSettings.ToArray
-        productIn.PriceMaps = priceMaps.ToArray
+        productDTA.CalculationSettings = calculationSettings.ToArray
+        productDTA.PriceMaps = priceMaps.ToArray
         If attributeMapItems.Count > 0 Then
-            productIn.Attributes = attributeMapItems.ToArray
+            productDTA.Attributes = attributeMapItems.ToArray
         End If
 
         ' Only deposit products publish a nature; for other products NatureSpecified is False,
         ' so the OTHER value is not emitted.
-        productIn.Nature = IIf(productTMP.IsDeposit, ProductNatureEnum.KEYCARD_DEPOSIT, ProductNatureEnum.OTHER)
-        productIn.NatureSpecified = productTMP.IsDeposit
+        productDTA.Nature = IIf(productTMP.IsDeposit, ProductNatureEnum.KEYCARD_DEPOSIT, ProductNatureEnum.OTHER)
+        productDTA.NatureSpecified = productTMP.IsDeposit
 
-        productIn.AutomaticReceipt = productTMP.AutomaticReceipt
-        productIn.IsAdditionalProductOnly = productTMP.IsAdditionalProductOnly
-        productIn.SortOrder = productTMP.SortOrder
-        productIn.SortOrderSpecified = productTMP.SortOrderSpecified
+        productDTA.AutomaticReceipt = productTMP.AutomaticReceipt
+        productDTA.IsAdditionalProductOnly = productTMP.IsAdditionalProductOnly
+        productDTA.SortOrder = productTMP.SortOrder
+        productDTA.SortOrderSpecified = productTMP.SortOrderSpecified
 
 
         Dim consumerCategories As New List(Of String)
@@ -941,10 +934,10 @@ Public Class GPublisher
         For Each priceCategory As GTmpKey In productTMP.PriceCategoryList
             priceCategories.Add(priceCategory.GetKey)
         Next
-        productIn.ConsumerCategoryIds = consumerCategories.ToArray
-        productIn.PriceCategoryIds = priceCategories.ToArray
-        productIn.ProductCategoryId = productTMP.ProductCategory.GetKey
-        productIn.TaxRateId = productTMP.Tax.GetKey
+        productDTA.ConsumerCategoryIds = consumerCategories.ToArray
+        productDTA.PriceCategoryIds = priceCategories.ToArray
+        productDTA.ProductCategoryId = productTMP.ProductCategory.GetKey
+        productDTA.TaxRateId = productTMP.Tax.GetKey
 
         Dim labels As New List(Of LocalizedText)
         For Each l As GSupportedLanguage In languageList
@@ -952,8 +945,7 @@ Public Class GPublisher
                 labels.Add(New LocalizedText(GetDTALanguageCode(l.LanguageCode), ErrorInfo))
             End If
         Next
-        productIn.Name = labels.ToArray
-        productIn = Nothing
+        productDTA.Name = labels.ToArray
         If TypeOf (productDTA) Is MerchandizeProduct Then
             Dim productMerch As MerchandizeProduct = CType(productDTA, MerchandizeProduct)
             Dim mIAPIs As New List(Of AdditionalProductItemMapItem)

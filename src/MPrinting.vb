@@ -844,14 +844,12 @@ Module MPrinting
         Dim printingFormatSize = New Size(printingFormat.YDim, printingFormat.XDim)
         Dim bottomLeft = New GDTACommon.Coordinates(bc.GXPos, bc.GYPos)
 
-        Dim yDim As Object = printingFormatSize.Width - bc.GYPos
+        Dim yDim As Decimal = printingFormatSize.Width - bc.GYPos
         Dim barcodeArea = New PrintingArea(bottomLeft, New Size(yDim, bc.GYDim), GDevice.GDeclaration.EFieldWritingDirection.EFLeftToRight)
         ' CShort rounds to the nearest whole number, ties to even, and throws OverflowException
         ' for a height above 32767.
         Dim coordTransformations = New Transformations(printingFormat.PrinterType_Code, CShort(printingFormatSize.Height))
-        ' printMaskItem and yDim are typed Object, so the member assignments below are bound at
-        ' run time, and a mistyped member name fails only when this runs.
-        Dim printMaskItem As Object = New GDTACommon.TextPrintMaskItem()
+        Dim printMaskItem As New GDTACommon.TextPrintMaskItem()
         printMaskItem.Location = barcodeArea.TopLeft.Transform(coordTransformations.AxisToDTA)
         printMaskItem.Size = New GDTACommon.Coordinates(barcodeArea.Size.Width, barcodeArea.Size.Height)
         printMaskItem.Angle = 0
