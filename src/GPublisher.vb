@@ -2008,7 +2008,7 @@ Public Class GPublisher
             If photoRequired <> NoOptionalMandatoryEnum.no Then
                 mTmpProduct.IsPhotoRequired = photoRequired
             End If
-            If mTmpProduct.ObjectType <> 0 Then
+            If mTmpProduct.ObjectType <> EProductObjectType.Merchandize Then
                 ' All products sharing a validity category key should have the same duration;
                 ' a mismatch is only reported as a warning.
                 Dim tmpValidityCategoryValidationKey As GTmpKeyValidityCategory = catalogTMP.ValidityCategoryList.FindItem(tmpValidityCategoryKey.GetKey)
@@ -2026,7 +2026,7 @@ Public Class GPublisher
             Me.AddUniqueItem(tpg.PriceGroup.GetPriceCategory(), mTmpProduct.PriceCategoryList)
             mTmpProduct.TicketPriceGroupList.Add(tpg, tpg.GetKey, Nothing, Nothing)
 
-            If mTmpProduct.ObjectType <> 0 Then
+            If mTmpProduct.ObjectType <> EProductObjectType.Merchandize Then
                 'Product with no data are not manage in Validity Category. they cannot be representing using the current duration
                 Me.AddUniqueItem(tmpValidityCategoryKey, catalogTMP.ValidityCategoryList)
             End If

@@ -353,7 +353,7 @@ Friend Class GTmpCatalog
     Public AttributeTypeList As New GBasic.GGenericCollection(Of String)
     Public PrintingAttributeList As New GBasic.GGenericCollection(Of String)
     Public MediaList As New GBasic.GGenericCollection(Of String)
-    Public ProductCategoryList As New GBasic.GGenericCollection(Of GTmpKeyProductCategory) '--600
+    Public ProductCategoryList As New GBasic.GGenericCollection(Of GTmpKeyProductCategory)
     Public ConsumerCategoryList As New GBasic.GGenericCollection(Of GTmpKey)
     Public ValidityCategoryList As New GBasic.GGenericCollection(Of GTmpKeyValidityCategory)
     Public ProducList As New GBasic.GGenericCollection(Of GTmpProduct)
@@ -419,7 +419,7 @@ Friend Class GTmpTicket
         ' type's.
         Select Case ObjectType
             Case GGlobal.EProductObjectType.TicketProduct
-                '--600 Add ProductType, ValidityCategory in key
+                ' Add ProductType, ValidityCategory in key
                 Dim code As String = ProductType_Code.Value & "-" & Unit_Code.Value & Me.Usage.ToString
                 Return New GTmpKeyProductCategory(CompanyCode.Value, code, gtpKey, GetValidityCategoryKey(pv))
             Case Else
@@ -689,7 +689,7 @@ Friend Class GTmpProduct
 
         _Key = key
         _ObjectType = objectType
-        _IsPaperTicket = IsPaperProduct  '--82
+        _IsPaperTicket = IsPaperProduct
         _IsControlled = IsControlled
         _IsPrintable = IsPrintable
 
@@ -709,7 +709,7 @@ Friend Class GTmpProduct
 
     Public ReadOnly Property IsPaperTicket As Boolean
         Get
-            Return Me._IsPaperTicket '82
+            Return Me._IsPaperTicket
         End Get
     End Property
 
@@ -729,7 +729,6 @@ Friend Class GTmpProduct
 
 End Class
 
-'--600
 Friend Class GTmpTimePeriod
     Public Publishable As Boolean
     Public Period As GDTACommon.TimePeriod
