@@ -68,7 +68,7 @@ Public Class GDTAPublisher
             ' Matching is by member name, ignoring case, not by numeric value, so the two
             ' enums may number their members differently. A name with no match throws, which
             ' is reported as False.
-            Dim DTALanguageCode As Object = [Enum].Parse(GetType(GDTACommon.LanguageCodeEnum), g7LanguageCode.ToString, True)
+            [Enum].Parse(GetType(GDTACommon.LanguageCodeEnum), g7LanguageCode.ToString, True)
             IsLanguageInDTAEnum = True
         Catch ex As Exception
             IsLanguageInDTAEnum = False

@@ -1465,7 +1465,6 @@ Public Class GPublisher
     ''' </summary>
     Private Function PrepareCatalogTMP(ByRef catalogTMP As GTmpCatalog) As Boolean
         Dim bSuccess As Boolean
-        Dim tmpKey As New GBasic.GCodeAndCompany
 
 
         catalogTMP.Contract = New GContract
