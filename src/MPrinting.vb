@@ -42,7 +42,7 @@ Module MPrinting
         Dim PrintingFormatColl As GGenericCollection(Of GPrintingFormat) = Nothing
 
         Dim PrintingFormat As GPrintingFormat
-        Dim pftmp As GTmpKey
+        Dim pfKey As GTmpKey
         Dim pm As GDTACommon.PrintMask
         Dim TF As New GTextField
         Dim SearchedPM As Boolean = False
@@ -126,9 +126,9 @@ Module MPrinting
 
                                 ' The mask Id is the printing format key, so one mask is shared by
                                 ' every price group and by both passes that use the same format.
-                                pftmp = New GTmpKey(PrintingFormat.CompanyCode, PrintingFormat.Code)
+                                pfKey = New GTmpKey(PrintingFormat.CompanyCode, PrintingFormat.Code)
                                 'Remplissage de la collection de media
-                                Dim PM_MA_ID As New GPrintmaskMapId(pftmp.GetKey, PrintingFormat.OPOSUsage)
+                                Dim PM_MA_ID As New GPrintmaskMapId(pfKey.GetKey, PrintingFormat.OPOSUsage)
                                 If Not catalogTMP.MediaList.ExistItem(PM_MA_ID.MediaId) Then
                                     catalogTMP.MediaList.Add(PM_MA_ID.MediaId, PM_MA_ID.MediaId)
                                 End If
@@ -136,9 +136,9 @@ Module MPrinting
                                 ' Masks from the reservation pass are recorded as cancel masks for
                                 ' this price group.
                                 If pfType = GData.GDeclaration.EPFType.SaleType Then
-                                    tpg.SalePrintMaskIds.Add(PM_MA_ID, pftmp.GetKey)
+                                    tpg.SalePrintMaskIds.Add(PM_MA_ID, pfKey.GetKey)
                                 Else
-                                    tpg.CancelPrintMaskIds.Add(PM_MA_ID, pftmp.GetKey)
+                                    tpg.CancelPrintMaskIds.Add(PM_MA_ID, pfKey.GetKey)
                                 End If
 
                                 SearchedPM = False
@@ -146,7 +146,7 @@ Module MPrinting
                                 ' Masks are matched by Id only; this tells whether an earlier
                                 ' group or pass already built this format.
                                 For Each pmExist As GDTACommon.PrintMask In PrintMasks
-                                    If pmExist.Id = pftmp.GetKey Then
+                                    If pmExist.Id = pfKey.GetKey Then
                                         SearchedPM = True
                                     End If
                                 Next
@@ -163,7 +163,7 @@ Module MPrinting
                                     pm.PrinterType = GetDTAPrinterType(PrintingFormat.PrinterType_Code)
                                     'Boucle sur les champs texte
                                     If PublishTextField(tpg, catalogTMP, PrintingFormat, languageList, pm, PrintAttributes, PrintMasks) Or PublishImageField(PrintingFormat, pm) Then
-                                        pm.Id = pftmp.GetKey
+                                        pm.Id = pfKey.GetKey
 
                                         For Each SupportedLanguage As GSupportedLanguage In languageList
                                             loLocalizedTextList.Add(New GDTACommon.LocalizedText(GGlobal.GetDTALanguageCode(SupportedLanguage.LanguageCode), PrintingFormat.Label.Value))
@@ -225,21 +225,21 @@ Module MPrinting
 
                                 For Each PrintingFormat In PrintingFormatColl
 
-                                    pftmp = New GTmpKey(PrintingFormat.CompanyCode, PrintingFormat.Code)
+                                    pfKey = New GTmpKey(PrintingFormat.CompanyCode, PrintingFormat.Code)
                                     'Remplissage de la collection de media
-                                    Dim PM_MA_ID As New GPrintmaskMapId(pftmp.GetKey, PrintingFormat.OPOSUsage)
+                                    Dim PM_MA_ID As New GPrintmaskMapId(pfKey.GetKey, PrintingFormat.OPOSUsage)
                                     If Not catalogTMP.MediaList.ExistItem(PM_MA_ID.MediaId) Then
                                         catalogTMP.MediaList.Add(PM_MA_ID.MediaId, PM_MA_ID.MediaId)
                                     End If
 
                                     ' LPrintMaskIds takes both sale and reservation masks; linked
                                     ' tickets have no separate cancel list.
-                                    LT.LPrintMaskIds.Add(PM_MA_ID, pftmp.GetKey)
+                                    LT.LPrintMaskIds.Add(PM_MA_ID, pfKey.GetKey)
 
                                     SearchedPM = False
 
                                     For Each pmExist As GDTACommon.PrintMask In PrintMasks
-                                        If pmExist.Id = pftmp.GetKey Then
+                                        If pmExist.Id = pfKey.GetKey Then
                                             SearchedPM = True
                                         End If
                                     Next
@@ -260,7 +260,7 @@ Module MPrinting
                                         ' pm.PrintMaskItems while PublishImageField prepends to
                                         ' it.
                                         If PublishLTextField(LT, catalogTMP, PrintingFormat, languageList, pm, PrintAttributes, PrintMasks) Or PublishImageField(PrintingFormat, pm) Then
-                                            pm.Id = pftmp.GetKey
+                                            pm.Id = pfKey.GetKey
 
                                             For Each SupportedLanguage As GSupportedLanguage In languageList
                                                 'Ticket Unit équivalent au Label
